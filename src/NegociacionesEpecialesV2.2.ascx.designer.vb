@@ -1,0 +1,10 @@
+Option Strict On
+Option Explicit On
+
+Partial Public Class NegociacionesEpecialesV2
+    Inherits System.Web.UI.UserControl
+
+    Public Sub New()
+    End Sub
+
+End Class

@@ -1,0 +1,8 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class NegociacionesEpecialesV2
+    Inherits System.Web.UI.UserControl
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class NegociacionesVisitas
+    Inherits Global.System.Web.UI.UserControl
+
+End Class
