@@ -17,7 +17,7 @@ pg_lsclusters -h | grep -q "^$PGV main" || pg_createcluster "$PGV" main >/dev/nu
 pg_ctlcluster "$PGV" main start 2>/dev/null || true
 for i in $(seq 30); do pg_isready -h 127.0.0.1 -q && break; sleep 1; done
 psql_su() { su postgres -c "psql -v ON_ERROR_STOP=1 -q $*"; }
-if [ "${RESET_DB:-0}" = 1 ]; then psql_su "-c 'DROP DATABASE IF EXISTS cobranza'"; fi
+if [ "${RESET_DB:-0}" = 1 ]; then psql_su "-c 'DROP DATABASE IF EXISTS cobranza WITH (FORCE)'"; fi
 psql_su "-tc \"SELECT 1 FROM pg_roles WHERE rolname='cobranza'\"" | grep -q 1 \
   || psql_su "-c \"CREATE ROLE cobranza LOGIN PASSWORD 'cobranza'\""
 if ! psql_su "-tc \"SELECT 1 FROM pg_database WHERE datname='cobranza'\"" | grep -q 1; then

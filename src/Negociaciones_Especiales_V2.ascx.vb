@@ -10,7 +10,7 @@ Partial Public Class NegociacionesEpecialesV2
     ''' run time. A flag that is not numeric throws InvalidCastException. A number outside 1 to 7
     ''' matches no branch, and the function returns Nothing.
     ''' </summary>
-    Public Function GenerarComentario(ByVal V_Bandera As String, ByVal V_Comentario As String, ByVal V_Telefono As String, ByVal V_Escenario As String) As String
+    Public Function GenerarComentario(ByVal V_Bandera As String, Optional ByVal V_Comentario As String = "", Optional ByVal V_Telefono As String = "", Optional ByVal V_Escenario As String = "") As String
         'Opción 1 para generar el comentario antes de registrar la Negociacion
         'Opción 2 para generar el comentario antes de enviar el correo  de notificacion
         'Opción 3 para generar el comentario antes de enviar el correo  Telefono restringido
