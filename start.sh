@@ -3,12 +3,14 @@
 # fastcgi-mono-server4 and nginx. Then it opens at http://127.0.0.1:${PORT:-8080}/LogIn.aspx
 #   RESET_DB=1 ./start.sh   drops and reloads the database
 #   BUILD=1 ./start.sh      rebuilds the site
+#   PORT, FCGI_PORT, DB_NAME  other ports and database (Web.config must name that database)
 set -euo pipefail
 cd "$(dirname "$0")"
 TOP=$(pwd)
 PORT=${PORT:-8080}
 FCGI=${FCGI_PORT:-9000}
 RUN=${RUN_DIR:-/tmp/cobranza-$PORT}
+DB=${DB_NAME:-cobranza}
 export MONO_IOMAP=all
 
 # PostgreSQL
@@ -17,12 +19,12 @@ pg_lsclusters -h | grep -q "^$PGV main" || pg_createcluster "$PGV" main >/dev/nu
 pg_ctlcluster "$PGV" main start 2>/dev/null || true
 for i in $(seq 30); do pg_isready -h 127.0.0.1 -q && break; sleep 1; done
 psql_su() { su postgres -c "psql -v ON_ERROR_STOP=1 -q $*"; }
-if [ "${RESET_DB:-0}" = 1 ]; then psql_su "-c 'DROP DATABASE IF EXISTS cobranza WITH (FORCE)'"; fi
+if [ "${RESET_DB:-0}" = 1 ]; then psql_su "-c 'DROP DATABASE IF EXISTS $DB WITH (FORCE)'"; fi
 psql_su "-tc \"SELECT 1 FROM pg_roles WHERE rolname='cobranza'\"" | grep -q 1 \
   || psql_su "-c \"CREATE ROLE cobranza LOGIN PASSWORD 'cobranza'\""
-if ! psql_su "-tc \"SELECT 1 FROM pg_database WHERE datname='cobranza'\"" | grep -q 1; then
-  psql_su "-c 'CREATE DATABASE cobranza OWNER cobranza'"
-  for f in db/*.sql; do PGPASSWORD=cobranza psql -v ON_ERROR_STOP=1 -q -h 127.0.0.1 -U cobranza -d cobranza -f "$f"; done
+if ! psql_su "-tc \"SELECT 1 FROM pg_database WHERE datname='$DB'\"" | grep -q 1; then
+  psql_su "-c 'CREATE DATABASE $DB OWNER cobranza'"
+  for f in db/*.sql; do PGPASSWORD=cobranza psql -v ON_ERROR_STOP=1 -q -h 127.0.0.1 -U cobranza -d $DB -f "$f"; done
 fi
 
 # Build

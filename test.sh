@@ -2,6 +2,8 @@
 # Builds the site and the tests, starts the program on a freshly loaded database and runs the tests.
 set -euo pipefail
 cd "$(dirname "$0")"
+export SITE_URL="http://127.0.0.1:${PORT:-8080}/"
+export DB_CONEXION="Host=127.0.0.1;Database=${DB_NAME:-cobranza};Username=cobranza;Password=cobranza"
 RESET_DB=1 BUILD=1 ./start.sh
 dotnet build tests/Tests.vbproj -nologo -v q
 RUNNER=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net462" -name xunit.console.exe | head -1)
