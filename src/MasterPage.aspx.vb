@@ -17,7 +17,7 @@ Partial Public Class Principal
     Protected WithEvents PhNegociacion As PlaceHolder
 
     ' The controls that show the loaded credit.
-    Private ReadOnly Informacion() As String = {}
+    Private ReadOnly Informacion() As String = {"InformacionGeneral.ascx", "InformacionFinanciera.ascx"}
 
     Protected Sub Page_Init(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Init
         Dim U As USUARIO = Session("USUARIO")
