@@ -18,7 +18,12 @@ Public Module Class_MasterPage
     End Function
 
     Public Sub CancelarPP(ByVal motivo As String, ByVal supervisor As String, ByVal modo As Integer)
-        Throw New NotImplementedException("Class_MasterPage.CancelarPP")
+        ' Cancels the promise in force of a credit. motivo = the reason & "," & the credit (split
+        ' at the last comma, the reason may hold commas); supervisor = who authorised it. Both are kept.
+        Dim Coma As Integer = If(motivo, "").LastIndexOf(",")
+        Dim Credito As String = If(motivo, "").Substring(Coma + 1)
+        Dim Razon As String = If(Coma < 0, "", motivo.Substring(0, Coma))
+        Ejecuta("UPDATE promesas SET estatus = 'CANCELADA', motivo_cancelacion = @p2, supervisor_cancela = @p3, fecha_cancelacion = now() WHERE credito = @p1 AND estatus = 'VIGENTE'", Credito, Razon, supervisor)
     End Sub
 
 End Module
