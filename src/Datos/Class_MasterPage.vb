@@ -1,4 +1,3 @@
-' TRANSITIONAL SIGNATURES: bodies are being written; each member throws until then.
 Public Module Class_MasterPage
 
     ' Fills the list with the catalogue entries of one list (mode 1 reasons for contact, 2 and 5
