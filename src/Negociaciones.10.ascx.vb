@@ -442,4 +442,148 @@ Partial Public Class Negociaciones
 
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Shows and fills the capture fields that the chosen result needs: the ones ValidaEstructura
+    ''' checks and GenerarComentario reads, keyed on the first four characters of the value.
+    ''' </summary>
+    Protected Sub DdlResultado_Gestion_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DdlResultado_Gestion.SelectedIndexChanged
+        LimpiarEspecial()
+        PnlIl.Visible = False
+        DdlMotivoIl.SelectedValue = "Seleccione"
+        Dim V_Codigo As String = DdlResultado_Gestion.SelectedValue.Substring(0, 4)
+        DdlEscenario.Items.Clear()
+        DdlEscenario.Items.Add("Seleccione")
+        If V_Codigo = "DIIL" Then
+            ' Scenario "1" gives the wording of exhausted actions, "2" the official document, which
+            ' also asks for the status in DdlMotivoIl.
+            PnlGO.Visible = True
+            DdlEscenario.Items.Add(New ListItem("Acciones Minimas Agotadas", "1"))
+            DdlEscenario.Items.Add(New ListItem("Documento Oficial", "2"))
+        ElseIf V_Codigo = "GTRS" Or V_Codigo = "INRS" Or V_Codigo = "GTHU" Or V_Codigo = "GTNC" Or V_Codigo = "GTNM" Or V_Codigo = "INAM" Or V_Codigo = "INCT" Or V_Codigo = "GOSA" Or V_Codigo = "INHU" Then
+            PnlGO.Visible = True
+            DdlEscenario.Items.Add("Escenario 1")
+            DdlEscenario.Items.Add("Escenario 2")
+        ElseIf V_Codigo = "INND" Or V_Codigo = "GTRD" Or V_Codigo = "INRD" Or V_Codigo = "DIFA" Then
+            PnlParentesco.Visible = True
+            LblParentesco.Visible = True
+            DdlParentesco.Visible = True
+            DdlParentesco.Items.Add("Seleccione")
+            For Each Parentesco As String In {"Esposo(a)", "Padre", "Madre", "Hijo(a)", "Hermano(a)", "Otro Familiar", "Conocido", "Companero De Trabajo"}
+                DdlParentesco.Items.Add(Parentesco)
+            Next
+            LblNombre.Visible = True
+            TxtNombre.Visible = True
+            If V_Codigo = "DIFA" Then
+                LblFechaD.Visible = True
+                TxtFechaD.Visible = True
+                ImgFechaD.Visible = True
+                LblCiudad.Visible = True
+                TxtCiudad.Visible = True
+                LblActaD.Visible = True
+                TxtActaD.Visible = True
+            End If
+        ElseIf V_Codigo = "DIFR" Or V_Codigo = "DIAC" Or V_Codigo = "DILQ" Then
+            PnlACLQ.Visible = True
+            LblFechaDI.Visible = True
+            TxtFechaDI.Visible = True
+            ImgFechaDI.Visible = True
+            LblMontoDI.Visible = True
+            TxtMontoDI.Visible = True
+            If V_Codigo = "DIFR" Then
+                LblFolioDI.Visible = True
+                DdlFolioDI.Visible = True
+                LblNumeroFDI.Visible = True
+                TxtNumeroFDI.Visible = True
+                LblTipoDI.Visible = True
+                DDlTipoDI.Visible = True
+            Else
+                LblMedioDI.Visible = True
+                TxtMedioDI.Visible = True
+                LblPlazoDI.Visible = (V_Codigo = "DIAC")
+                TxtPlazoDI.Visible = (V_Codigo = "DIAC")
+                LblAgenciaDI.Visible = (V_Codigo = "DILQ")
+                TxtAgenciaDI.Visible = (V_Codigo = "DILQ")
+            End If
+        ElseIf V_Codigo = "GTPV" Or V_Codigo = "GTPE" Or V_Codigo = "INPE" Then
+            PnlPV.Visible = True
+            LblFechaPV.Visible = True
+            TxtFechaPV.Visible = True
+            ImgFechaPV.Visible = True
+            LblMontoPV.Visible = True
+            TxtMontoPV.Visible = True
+            LblSecPV.Visible = True
+            TxtSecPV.Visible = True
+            If V_Codigo <> "GTPV" Then
+                LblMedioPV.Visible = True
+                TxtMedioPV.Visible = True
+                LblSecPV.Text = "Número De Autorización"
+            End If
+        ElseIf V_Codigo = "NSMN" Or V_Codigo = "GOTG" Or V_Codigo Like "GD*" Then
+            PnlNS.Visible = True
+            LblFechaNS.Visible = True
+            TxtFechaNS.Visible = True
+            ImgFechaNS.Visible = True
+            If V_Codigo = "NSMN" Then
+                LblMontoNS.Visible = True
+                TxtMontoNS.Visible = True
+            ElseIf V_Codigo = "GOTG" Then
+                LblNombreNS.Text = "Dato A Restringir"
+                LblNombreNS.Visible = True
+                TxtNombreNS.Visible = True
+            End If
+        End If
+        ' Pago Parcial saves the amount and date of the payment whatever the result.
+        If DdlTiposNegociaciones.SelectedItem.ToString = "Pago Parcial" Then
+            PnlPV.Visible = True
+            LblFechaPV.Visible = True
+            TxtFechaPV.Visible = True
+            ImgFechaPV.Visible = True
+            LblMontoPV.Visible = True
+            TxtMontoPV.Visible = True
+        End If
+        ' Restriction results are saved once per phone or e-mail checked in the popup.
+        If V_Codigo.Substring(2, 2) = "RS" Then
+            RsTelefonos()
+        End If
+        PintarResultados()
+    End Sub
+
+    ''' <summary>
+    ''' DIIL with scenario "2" asks for the status; GOSA with "Escenario 2" asks for the name that the
+    ''' comment carries.
+    ''' </summary>
+    Protected Sub DdlEscenario_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DdlEscenario.SelectedIndexChanged
+        Dim V_Codigo As String = DdlResultado_Gestion.SelectedValue.Substring(0, 4)
+        PnlIl.Visible = (V_Codigo = "DIIL" And DdlEscenario.SelectedValue = "2")
+        If Not PnlIl.Visible Then DdlMotivoIl.SelectedValue = "Seleccione"
+        If V_Codigo = "GOSA" Then
+            PnlNS.Visible = (DdlEscenario.SelectedValue = "Escenario 2")
+            LblNombreNS.Visible = PnlNS.Visible
+            TxtNombreNS.Visible = PnlNS.Visible
+        End If
+        PintarResultados()
+    End Sub
+
+    ''' <summary>
+    ''' Colours the results by their third comma field (1 green, 2 red, 3 gray); item attributes
+    ''' are not kept across postbacks.
+    ''' </summary>
+    Sub PintarResultados()
+        Try
+            For Each Elemento As ListItem In DdlResultado_Gestion.Items
+                If Not Elemento.Value = "Seleccione" Then
+                    If Elemento.Value.Split(",")(2) = "1" Then
+                        Elemento.Attributes.Add("style", "background-color:green")
+                    ElseIf Elemento.Value.Split(",")(2) = "2" Then
+                        Elemento.Attributes.Add("style", "background-color:red")
+                    ElseIf Elemento.Value.Split(",")(2) = "3" Then
+                        Elemento.Attributes.Add("style", "background-color:gray")
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+
+        End Try
+    End Sub
 End Class

@@ -295,6 +295,21 @@ Partial Public Class Negociaciones
         LblTituloTelefonos.Text = "Restricción De Telefonos"
     End Sub
 
+    ''' <summary>
+    ''' Only an "Oficina" phone takes an extension, which ValidaTelefono then requires. The postback
+    ''' comes from inside the popup, so it is shown again.
+    ''' </summary>
+    Protected Sub DdlHist_Te_Tipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DdlHist_Te_Tipo1.SelectedIndexChanged, DdlHist_Te_Tipo2.SelectedIndexChanged, DdlHist_Te_Tipo3.SelectedIndexChanged, DdlHist_Te_Tipo4.SelectedIndexChanged, DdlHist_Te_Tipo5.SelectedIndexChanged
+        Dim DdlTipo As DropDownList = CType(sender, DropDownList)
+        Dim TxtExt As TextBox = CType(Me.FindControl("TxtHist_Te_Extension" & DdlTipo.ID.Substring(DdlTipo.ID.Length - 1)), TextBox)
+        TxtExt.Enabled = (DdlTipo.SelectedValue = "Oficina")
+        If Not TxtExt.Enabled Then TxtExt.Text = ""
+        MpuTelefonos.Show()
+        PnlRS.Visible = False
+        PnlIA.Visible = True
+        LblTituloTelefonos.Text = "Información Adicional"
+    End Sub
+
 #End Region
 
 End Class

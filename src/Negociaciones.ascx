@@ -347,10 +347,6 @@
                     Escenario:
                     <asp:DropDownList ID="DdlEscenario" runat="server" AutoPostBack="True">
                         <asp:ListItem Value="Seleccione">Seleccione</asp:ListItem>
-                        <asp:ListItem Value="Escenario 1">Escenario 1</asp:ListItem>
-                        <asp:ListItem Value="Escenario 2">Escenario 2</asp:ListItem>
-                        <asp:ListItem Value="1">Ilocalizable: acciones minimas agotadas (1)</asp:ListItem>
-                        <asp:ListItem Value="2">Ilocalizable: documento oficial (2)</asp:ListItem>
                     </asp:DropDownList>
                 </asp:Panel>
 
@@ -432,14 +428,6 @@
                             <td>
                                 <asp:DropDownList ID="DdlParentesco" runat="server" Visible="False">
                                     <asp:ListItem Value="Seleccione">Seleccione</asp:ListItem>
-                                    <asp:ListItem Value="Esposo(a)">Esposo(a)</asp:ListItem>
-                                    <asp:ListItem Value="Padre">Padre</asp:ListItem>
-                                    <asp:ListItem Value="Madre">Madre</asp:ListItem>
-                                    <asp:ListItem Value="Hijo(a)">Hijo(a)</asp:ListItem>
-                                    <asp:ListItem Value="Hermano(a)">Hermano(a)</asp:ListItem>
-                                    <asp:ListItem Value="Otro Familiar">Otro Familiar</asp:ListItem>
-                                    <asp:ListItem Value="Conocido">Conocido</asp:ListItem>
-                                    <asp:ListItem Value="Companero De Trabajo">Companero De Trabajo</asp:ListItem>
                                 </asp:DropDownList>
                             </td>
                         </tr>
@@ -672,8 +660,8 @@
                     <asp:TextBox ID="Telefono1" runat="server" MaxLength="10" />
                     <ajaxToolkit:FilteredTextBoxExtender ID="Ftbe_Telefono1" runat="server" TargetControlID="Telefono1" FilterType="Numbers" />
                 </td>
-                <td><asp:DropDownList ID="DdlHist_Te_Tipo1" runat="server" /></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension1" runat="server" /></td>
+                <td><asp:DropDownList ID="DdlHist_Te_Tipo1" runat="server" AutoPostBack="True" /></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension1" runat="server" Enabled="False" /></td>
                 <td><asp:TextBox ID="Correo1" runat="server" /></td>
             </tr>
             <tr>
@@ -682,8 +670,8 @@
                     <asp:TextBox ID="Telefono2" runat="server" MaxLength="10" />
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono2_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono2" FilterType="Numbers" />
                 </td>
-                <td><asp:DropDownList ID="DdlHist_Te_Tipo2" runat="server" /></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension2" runat="server" /></td>
+                <td><asp:DropDownList ID="DdlHist_Te_Tipo2" runat="server" AutoPostBack="True" /></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension2" runat="server" Enabled="False" /></td>
                 <td><asp:TextBox ID="Correo2" runat="server" /></td>
             </tr>
             <tr>
@@ -692,8 +680,8 @@
                     <asp:TextBox ID="Telefono3" runat="server" MaxLength="10" />
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono3_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono3" FilterType="Numbers" />
                 </td>
-                <td><asp:DropDownList ID="DdlHist_Te_Tipo3" runat="server" /></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension3" runat="server" /></td>
+                <td><asp:DropDownList ID="DdlHist_Te_Tipo3" runat="server" AutoPostBack="True" /></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension3" runat="server" Enabled="False" /></td>
                 <td><asp:TextBox ID="Correo3" runat="server" /></td>
             </tr>
             <tr>
@@ -702,8 +690,8 @@
                     <asp:TextBox ID="Telefono4" runat="server" MaxLength="10" />
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono4_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono4" FilterType="Numbers" />
                 </td>
-                <td><asp:DropDownList ID="DdlHist_Te_Tipo4" runat="server" /></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension4" runat="server" /></td>
+                <td><asp:DropDownList ID="DdlHist_Te_Tipo4" runat="server" AutoPostBack="True" /></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension4" runat="server" Enabled="False" /></td>
                 <td><asp:TextBox ID="Correo4" runat="server" /></td>
             </tr>
             <tr>
@@ -712,8 +700,8 @@
                     <asp:TextBox ID="Telefono5" runat="server" MaxLength="10" />
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono5_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono5" FilterType="Numbers" />
                 </td>
-                <td><asp:DropDownList ID="DdlHist_Te_Tipo5" runat="server" /></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension5" runat="server" /></td>
+                <td><asp:DropDownList ID="DdlHist_Te_Tipo5" runat="server" AutoPostBack="True" /></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension5" runat="server" Enabled="False" /></td>
                 <td><asp:TextBox ID="Correo5" runat="server" /></td>
             </tr>
         </table>
