@@ -11,6 +11,8 @@ Partial Public Class Negociaciones
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ScriptManager.GetCurrent(Page).RegisterPostBackControl(BtnAceptarPromesa)
+        ' The agreement PDF written on save is sent when the page comes back with ?PDF=1.
+        If Request.QueryString("PDF") = "1" Then DescargarPDF(CType(Session("Credito"), Credito).PR_MC_CREDITO & ".pdf", "pdf")
         If Session("Usuario") IsNot Nothing Then
             If Not IsPostBack Then
                 Llenar()

@@ -89,6 +89,7 @@ Partial Public Class Negociaciones
             If CType(Session.Item("USUARIO"), USUARIO).CAT_LO_PGESTION.ToString.Substring(6, 1) = "1" Then
                 Guardar_Gestion(Me.TxtHist_Ge_Comentario.Text, ResultadoValidacion)
                 Class_GenPDF.GenerarPDFTC(0, Session("Credito").PR_MC_CREDITO, CType(Session.Item("Usuario"), USUARIO).CAT_LO_USUARIO, Session("Credito").PR_MC_SUBPROD, Me.DdlTiposNegociaciones.SelectedItem.ToString, "")
+                ScriptManager.RegisterStartupScript(Me, Page.GetType(), "DescargarPDF", "window.location='MasterPage.aspx?PDF=1';", True)
             Else
                 TxtUsuarioA.Text = ""
                 TxtContrasenaA.Text = ""
@@ -100,6 +101,7 @@ Partial Public Class Negociaciones
         Else
             Guardar_Gestion(Me.TxtHist_Ge_Comentario.Text, ResultadoValidacion)
             Class_GenPDF.GenerarPDFTC(0, Session("Credito").PR_MC_CREDITO, CType(Session.Item("Usuario"), USUARIO).CAT_LO_USUARIO, Session("Credito").PR_MC_SUBPROD, Me.DdlTiposNegociaciones.SelectedItem.ToString, "")
+            ScriptManager.RegisterStartupScript(Me, Page.GetType(), "DescargarPDF", "window.location='MasterPage.aspx?PDF=1';", True)
 
         End If
 
