@@ -77,8 +77,8 @@ Partial Public Class Negociaciones
         End Try
 
 
-        ' This block recomputes typeCall from the session alone, so a missing or unknown session
-        ' value gives 0 even if the dropdown said "IN". tipoLabel and tipo_marc keep the values
+        ' This block recomputes typeCall from the dialer's session value; without one, typeCall
+        ' keeps the dropdown's choice from the first block. tipoLabel and tipo_marc keep the values
         ' set above. Errors are swallowed, leaving typeCall from the first block.
         Try
             obtenSetphone()
@@ -91,7 +91,6 @@ Partial Public Class Negociaciones
             End If
 
             If Current.Session("typeCall") Is Nothing Or Current.Session("typeCall") = "null" Or Current.Session("typeCall") = "undefined" Then
-                typeCall = 0
             Else
 
                 If Current.Session("typeCall") = 2 Then

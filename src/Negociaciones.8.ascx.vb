@@ -539,7 +539,8 @@ Partial Public Class Negociaciones
                     Else
                         ds = Class_Negociaciones.LlenarElementosNego(TxtFechaPagoInicial12.Text, TxtFechaPago12.Text, i, 1)
                         dr.Item(0) = ds.Tables("ELEMENTOS").Rows(0).Item("Fecha")
-                        dr.Item(1) = SaldoNS - ultimonp
+                        mismo = SaldoNS - ultimonp
+                        dr.Item(1) = mismo
                         ultimonp = ultimonp + mismo
                         dt.Rows.Add(dr)
                         dr = dt.NewRow

@@ -34,8 +34,15 @@ Namespace AjaxControlToolkit
         End Sub
 
         ' A popup shows only on the response in which the code asked for it, as on the client.
-        Protected Overrides Sub OnPreRender(e As EventArgs)
-            MyBase.OnPreRender(e)
+        ' It is decided when the page starts to prerender, before the popup's own controls do: a
+        ' hidden popup's boxes then do not ask for their values back, so a box ticked in a closed
+        ' popup stays ticked.
+        Protected Overrides Sub OnInit(e As EventArgs)
+            MyBase.OnInit(e)
+            AddHandler Page.PreRender, AddressOf Decidir
+        End Sub
+
+        Private Sub Decidir(sender As Object, e As EventArgs)
             Dim popup As Control = NamingContainer.FindControl(PopupControlID)
             If popup IsNot Nothing Then popup.Visible = shown
         End Sub
