@@ -138,7 +138,7 @@ Partial Public Class Negociaciones
                     ' over the remaining payments. This assumes at least two payments, because the
                     ' divisor is the number of payments minus one. In the Descuento branch, the
                     ' balance is the one derived from the discount.
-                    TxtMontoPagos12.Text = Math.Round((Val(LblMinSaldoNego1.Text) - Val(LblMinSaldoNego0.Text) * 0.03) / Val((DdlCat_Ne_Num_Pagos0.SelectedValue) - 1), 0)
+                    TxtMontoPagos12.Text = Math.Round((Val(LblMinSaldoNego1.Text) - Val(LblMinSaldoNego1.Text) * 0.03) / Val((DdlCat_Ne_Num_Pagos0.SelectedValue) - 1), 0)
                     TxtPagoInicial12.Text = Math.Round(Val(LblMinSaldoNego1.Text) * 0.03, 0)
                 Else
                     ' Example: balance 10000 over 6 payments gives an initial payment of 300 and
@@ -239,7 +239,7 @@ Partial Public Class Negociaciones
             LblMontoPagos12.Visible = True
             LblPagoInicial12.Visible = True
             If RblTipo0.SelectedValue = "Descuento" Then
-                TxtMontoPagos12.Text = Math.Round((Val(LblMinSaldoNego1.Text) - Val(LblMinSaldoNego0.Text) * 0.03) / Val((DdlCat_Ne_Num_Pagos0.SelectedValue) - 1), 0)
+                TxtMontoPagos12.Text = Math.Round((Val(LblMinSaldoNego1.Text) - Val(LblMinSaldoNego1.Text) * 0.03) / Val((DdlCat_Ne_Num_Pagos0.SelectedValue) - 1), 0)
                 TxtPagoInicial12.Text = Math.Round(Val(LblMinSaldoNego1.Text) * 0.03, 0)
             Else
                 TxtMontoPagos12.Text = Math.Round((Val(TxtSaldoNegociado0.Text) - Val(TxtSaldoNegociado0.Text) * 0.03) / Val(((DdlCat_Ne_Num_Pagos0.SelectedValue)) - 1), 0)

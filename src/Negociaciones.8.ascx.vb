@@ -426,11 +426,11 @@ Partial Public Class Negociaciones
         Dim ds As DataSet
         Dim SaldoNS As String = 0
         ' Same condition as in BtnVisualizar_Click, so the suffixed controls are read for the same
-        ' accounts. With "Descuento" the minimum negotiated balance label is used; otherwise the
+        ' accounts. With "Descuento" the discounted balance label is used; otherwise the
         ' amount the agent typed is used.
         If DdlTiposNegociaciones.SelectedItem.ToString = "Pago A 12 Meses" And (credito.PR_CA_ONUSOFFUS_REAL = "8ZGY" Or credito.PR_CA_ONUSOFFUS_REAL = "8ZGR") Then
             If RblTipo0.SelectedValue = "Descuento" Then
-                SaldoNS = LblMinSaldoNego2.Text
+                SaldoNS = LblMinSaldoNego1.Text
             Else
                 SaldoNS = TxtSaldoNegociado0.Text
             End If

@@ -25,16 +25,16 @@ Partial Class Negociaciones
         V_Mensaje = "OK"
         ' The negotiated balance is resolved before the mode branch because every 3% minimum below
         ' is taken from it. When "Descuento" is chosen, the typed value is a percentage, so the
-        ' balance comes from the minimum-balance label and not from the text box.
+        ' balance comes from the discounted-balance label and not from the text box.
         If V_Bandera = 6 Then
             If RblTipo0.SelectedValue = "Descuento" Then
-                V_SaldoNegociado = No_Money(LblMinSaldoNego2.Text)
+                V_SaldoNegociado = No_Money(LblMinSaldoNego1.Text)
             Else
                 V_SaldoNegociado = No_Money(TxtSaldoNegociado0.Text)
             End If
         Else
             If RblTipo.SelectedValue = "Descuento" Then
-                V_SaldoNegociado = Val(No_Money(LblMinSaldoNego.Text))
+                V_SaldoNegociado = Val(No_Money(LblMinSaldoNego0.Text))
             Else
                 V_SaldoNegociado = Val(No_Money(TxtSaldoNegociado.Text))
             End If
@@ -540,7 +540,7 @@ Partial Class Negociaciones
             End If
         ElseIf V_Bandera = 6 Then 'Validación Negociando 12 Pagos
             ' Mode 6 uses its own controls, RblTipo0 and TxtSaldoNegociado0, and its balance was
-            ' taken from LblMinSaldoNego2 or TxtSaldoNegociado0 at the start.
+            ' taken from LblMinSaldoNego1 or TxtSaldoNegociado0 at the start.
             If RblTipo0.SelectedValue = "Seleccione" Then
                 V_Mensaje = "Seleccione Una Opción De Negociar Por (1)"
             ElseIf TxtSaldoNegociado0.Text = "" Then
