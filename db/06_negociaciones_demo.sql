@@ -13,7 +13,9 @@ INSERT INTO copias VALUES
   ('2000000007', '1000000001', 'RAUL MENDOZA SOLIS', 'Vigente'),
   ('2000000008', '1000000001', 'TERESA CAMPOS LARA', 'Vigente'),
   ('2000000009', '1000000001', 'HECTOR FUENTES RIOS', 'Vigente'),
-  ('2000000010', '1000000001', 'CLAUDIA REYES VARGAS', 'Retirada');
+  ('2000000010', '1000000001', 'CLAUDIA REYES VARGAS', 'Retirada'),
+  ('2000000011', '1000000001', 'JAVIER OROZCO TAPIA', 'Vigente'),
+  ('2000000012', '1000000001', 'ADRIANA SERRANO GIL', 'Vigente');
 
 INSERT INTO creditos
 SELECT (jsonb_populate_record(c, jsonb_build_object('pr_mc_credito', k.credito, 'pr_cd_nombre', k.nombre, 'pr_mc_estatus', k.estatus))).*

@@ -136,6 +136,10 @@ Partial Public Class Negociaciones
         DdlResultado_Gestion.Visible = True
         DdlResultado_Gestion.Items.Clear()
         DdlResultado_Gestion.DataBind()
+        LblInformacion_Adicional.Visible = True
+        DdlInformacion_Adicional.Visible = True
+        LblRS.Visible = True
+        DdlRS.Visible = True
         ImgVerIA.Visible = False
         ImgVerRS.Visible = False
         LblHist_Ge_Telefono.Visible = True
