@@ -588,6 +588,25 @@ Public Class NegociacionesTests
     End Sub
 
     <Fact>
+    Public Sub Plan_sin_quita_de_capital_fija_el_saldo_y_se_guarda()
+        Preparar("2000000012")
+        Dim P As New Pantalla("2000000012")
+        P.Cambiar("DdlTiposNegociaciones", "00")
+        Assert.Equal("10000", P.T("TxtSaldoNegociado"))
+        Assert.True(P.Deshabilitado("RblTipo_1"))
+        Assert.Equal(Enumerable.Range(3, 21).Select(Function(i) i.ToString).Prepend("Seleccione").ToArray, P.Opciones("DdlCat_Ne_Num_Pagos").ToArray)
+        P.Cambiar("DdlCat_Ne_Num_Pagos", "5")
+        Assert.Equal("300", P.T("TxtInicialPay"))
+        Assert.Equal("1940", P.T("TxtMontoMenPay"))
+        P.Enviar("TxtInicialPay", "1000", "TxtMontoMenPay", "2000", "TxtFechaInicialPay", Dia(3), "TxtFechaMenPay", Dia(20), "BtnVisualizar", "Visualizar Calendario")
+        Assert.Equal("PFPS00", P.T("LblEtiquetaNego"))
+        Assert.Equal("10000", P.T("LblSaldoReal"))
+        Guardar(P, "PRN1")
+        Assert.Equal("Promesa Vigente Para " & Dia(3) & " Por $1,000.00", P.T("LblPromesa"))
+        Assert.Equal("6|10000.00|PFPS00|10000", Bd.Valor("SELECT count(*) || '|' || sum(monto) || '|' || min(etiqueta) || '|' || min(monto_negociado) FROM promesa_pagos WHERE credito = '2000000012'"))
+    End Sub
+
+    <Fact>
     Public Sub Pago_parcial_entrante_guarda_motivo_resultado_pago_y_promesa()
         Preparar("2000000005")
         Dim P As New Pantalla("2000000005")
