@@ -25,6 +25,7 @@
             Negociación:
             <asp:DropDownList ID="DdlControl" runat="server" AutoPostBack="True">
                 <asp:ListItem Value="" Text="(ninguna)" />
+                <asp:ListItem Value="NegociacionesEpecialesV2.ascx" Text="Especial" />
             </asp:DropDownList>
             <asp:Label ID="LblMensaje" runat="server" ForeColor="Red" />
         </p>
