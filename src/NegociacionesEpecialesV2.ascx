@@ -316,12 +316,9 @@
                         <td><asp:Label ID="LblResultado_Gestion" runat="server" Text="Resultado De La Gestión:" Visible="False"></asp:Label></td>
                         <td>
                             <asp:DropDownList ID="DdlResultado_Gestion" runat="server" AutoPostBack="True" Visible="False"></asp:DropDownList>
-                            <asp:DropDownList ID="DdlEscenario" runat="server" AutoPostBack="True">
+                            <%-- Its items per result are set by DdlResultado_Gestion_SelectedIndexChanged --%>
+                            <asp:DropDownList ID="DdlEscenario" runat="server" AutoPostBack="True" Visible="False">
                                 <asp:ListItem Text="Seleccione" Value="Seleccione" Selected="True"></asp:ListItem>
-                                <asp:ListItem Text="Escenario 1" Value="Escenario 1"></asp:ListItem>
-                                <asp:ListItem Text="Escenario 2" Value="Escenario 2"></asp:ListItem>
-                                <asp:ListItem Text="Ilocalizable: Acciones Mínimas Agotadas" Value="1"></asp:ListItem>
-                                <asp:ListItem Text="Ilocalizable: Documento Oficial" Value="2"></asp:ListItem>
                             </asp:DropDownList>
                         </td>
                     </tr>
@@ -402,15 +399,8 @@
                         </tr>
                         <tr>
                             <td>
-                                <asp:DropDownList ID="DdlParentesco" runat="server">
-                                    <asp:ListItem Text="Seleccione" Value="Seleccione" Selected="True"></asp:ListItem>
-                                    <asp:ListItem Text="Padre" Value="Padre"></asp:ListItem>
-                                    <asp:ListItem Text="Madre" Value="Madre"></asp:ListItem>
-                                    <asp:ListItem Text="Cónyuge" Value="Conyuge"></asp:ListItem>
-                                    <asp:ListItem Text="Hijo(a)" Value="Hijo(a)"></asp:ListItem>
-                                    <asp:ListItem Text="Hermano(a)" Value="Hermano(a)"></asp:ListItem>
-                                    <asp:ListItem Text="Otro" Value="Otro"></asp:ListItem>
-                                </asp:DropDownList>
+                                <%-- Filled by DdlResultado_Gestion_SelectedIndexChanged (LimpiarEspecial empties it) --%>
+                                <asp:DropDownList ID="DdlParentesco" runat="server"></asp:DropDownList>
                             </td>
                             <td><asp:TextBox ID="TxtNombre" runat="server"></asp:TextBox></td>
                         </tr>
