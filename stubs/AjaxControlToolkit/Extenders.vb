@@ -34,8 +34,19 @@ Namespace AjaxControlToolkit
         End Sub
 
         ' A popup shows only on the response in which the code asked for it, as on the client.
+        ' It is set when the page starts its PreRender too, before the popup's controls run
+        ' theirs: a control hidden only afterwards would still expect its posted value.
+        Protected Overrides Sub OnInit(e As EventArgs)
+            MyBase.OnInit(e)
+            AddHandler Page.PreRender, Sub() Mostrar()
+        End Sub
+
         Protected Overrides Sub OnPreRender(e As EventArgs)
             MyBase.OnPreRender(e)
+            Mostrar()
+        End Sub
+
+        Private Sub Mostrar()
             Dim popup As Control = NamingContainer.FindControl(PopupControlID)
             If popup IsNot Nothing Then popup.Visible = shown
         End Sub
