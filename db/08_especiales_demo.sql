@@ -22,6 +22,9 @@ FROM telefonos t CROSS JOIN especiales e WHERE t.credito = '1000000001' ORDER BY
 
 INSERT INTO correos (credito, correo) SELECT (4000000000 + n)::text, 'cliente@example.com' FROM especiales;
 
+-- The client of 4000000001 asked never to be called at this number.
+INSERT INTO lista_negra VALUES ('C4001', '5599999999');
+
 -- 4000000005 and 4000000006 carry a copy of the promise in force of 1000000006.
 INSERT INTO promesas (credito, usuario, alta)
 SELECT c, usuario, alta FROM promesas, (VALUES ('4000000005'), ('4000000006')) v (c)
