@@ -409,6 +409,26 @@ Public Class EspecialesTests
     End Sub
 
     <Fact>
+    Public Sub Validar_datos_de_contacto_obligatorio_pide_cada_telefono_y_el_domicilio()
+        Dim N As Navegador = Abrir("4000000010")
+        Cambiar(N, "DdlTiposNegociaciones", "PP")
+        LlamarAlPrimerTelefono(N)
+        Cambiar(N, "DdlResultado_Gestion", Opcion(N, "DdlResultado_Gestion", "GTTE"))
+        Dim Captura As String() = {"DdlEnviarDdv", "Si", "TxtHist_Ge_Comentario", "TELEFONO EQUIVOCADO DEL CLIENTE", "TxtMontoPV", "100", "TxtFechaPV", Dia(3, "ddMMyy"), "BtnGuardar", "Guardar"}
+        Enviar(N, {"GvCalTelefonos$ctl02$DdlTEL_VALIDO", "Valido"}.Concat(Captura).ToArray)
+        Assert.Equal("Valide Todos Los Telefonos De Contacto", Texto(N, "LblMsj"))
+        Enviar(N, {"GvCalTelefonos$ctl02$DdlTEL_VALIDO", "Valido", "GvCalTelefonos$ctl03$DdlTEL_VALIDO", "NoValido"}.Concat(Captura).ToArray)
+        Assert.Equal("Valide Dirección De Contacto", Texto(N, "LblMsj"))
+        Assert.Equal(0L, Cuenta("SELECT count(*) FROM validaciones WHERE credito = @p1", "4000000010"))
+        Enviar(N, {"GvCalTelefonos$ctl02$DdlTEL_VALIDO", "Valido", "GvCalTelefonos$ctl03$DdlTEL_VALIDO", "NoValido", "DdlPR_CD_DOM_VALIDO", "Valido"}.Concat(Captura).ToArray)
+
+        Assert.EndsWith("/MasterPage.aspx", N.Url)
+        Assert.Equal("3:TEL_CASA=Valido,3:TEL_CELULAR=NoValido,4:=Valido",
+                     Bd.Valor("SELECT string_agg(modo || ':' || coalesce(campo, '') || '=' || valor, ',' ORDER BY id) FROM validaciones WHERE credito = '4000000010'"))
+        Assert.Equal("GT|TE,GO|IA", Bd.Valor("SELECT string_agg(grupo || '|' || subcodigo, ',' ORDER BY id) FROM gestiones WHERE credito = '4000000010'"))
+    End Sub
+
+    <Fact>
     Public Sub Dictamen_DI_se_guarda_solo_con_la_autorizacion_de_un_supervisor()
         Dim N As Navegador = Abrir("4000000007")
         Cambiar(N, "DdlTiposNegociaciones", "PP")
