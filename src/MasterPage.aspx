@@ -26,6 +26,7 @@
             <asp:DropDownList ID="DdlControl" runat="server" AutoPostBack="True">
                 <asp:ListItem Value="" Text="(ninguna)" />
                 <asp:ListItem Value="Negociaciones.ascx" Text="Telefónica" />
+                <asp:ListItem Value="NegociacionesEpecialesV2.ascx" Text="Especial" />
             </asp:DropDownList>
             <asp:Label ID="LblMensaje" runat="server" ForeColor="Red" />
         </p>
