@@ -25,6 +25,7 @@
             Negociación:
             <asp:DropDownList ID="DdlControl" runat="server" AutoPostBack="True">
                 <asp:ListItem Value="" Text="(ninguna)" />
+                <asp:ListItem Value="NegociacionesVisitas.ascx" Text="Visita" />
             </asp:DropDownList>
             <asp:Label ID="LblMensaje" runat="server" ForeColor="Red" />
         </p>

@@ -447,6 +447,8 @@ Partial Class NegociacionesVisitas
                                     Else
                                         TxtUsuarioA.Text = ""
                                         TxtContrasenaA.Text = ""
+                                        ' BtnAceptarAceptar saves with this validation code.
+                                        Session("ValidarDatos") = V_ValidaDatos
                                         MpuAceptar.Show()
                                         LblAceptarA.Text = "Para Guardar O Modificar Un Dicamen Necesita Autorización."
                                     End If

@@ -248,9 +248,9 @@
 </tr>
 <tr>
 <td><asp:Label ID="LblResultado_Gestion" runat="server" Text="Resultado De La Gestión" /></td>
-<td><asp:DropDownList ID="DdlResultado_Gestion" runat="server" /></td>
+<td><asp:DropDownList ID="DdlResultado_Gestion" runat="server" AutoPostBack="True" /></td>
 <td>Escenario</td>
-<td><asp:DropDownList ID="DdlEscenario" runat="server">
+<td><asp:DropDownList ID="DdlEscenario" runat="server" AutoPostBack="True" Visible="False">
 <asp:ListItem Text="Seleccione" Value="Seleccione" />
 <asp:ListItem Text="Escenario 1" Value="Escenario 1" />
 <asp:ListItem Text="Escenario 2" Value="Escenario 2" />
@@ -322,17 +322,7 @@
 <table>
 <tr>
 <td><asp:Label ID="LblParentesco" runat="server" Text="Parentesco" /></td>
-<td><asp:DropDownList ID="DdlParentesco" runat="server">
-<asp:ListItem Text="Seleccione" Value="Seleccione" />
-<asp:ListItem Text="Titular" Value="Titular" />
-<asp:ListItem Text="Conyuge" Value="Conyuge" />
-<asp:ListItem Text="Padre" Value="Padre" />
-<asp:ListItem Text="Madre" Value="Madre" />
-<asp:ListItem Text="Hijo(a)" Value="Hijo(a)" />
-<asp:ListItem Text="Hermano(a)" Value="Hermano(a)" />
-<asp:ListItem Text="Otro Familiar" Value="Otro Familiar" />
-<asp:ListItem Text="Tercero" Value="Tercero" />
-</asp:DropDownList></td>
+<td><asp:DropDownList ID="DdlParentesco" runat="server" /></td>
 <td><asp:Label ID="LblNombre" runat="server" Text="Nombre" /></td>
 <td><asp:TextBox ID="TxtNombre" runat="server" /></td>
 </tr>
@@ -597,40 +587,40 @@ Resultados: <span style="background-color:green">&nbsp;Verde&nbsp;</span>
 <td><asp:Image ID="Image3" runat="server" ImageUrl="~/Images/telefono.png" AlternateText="1" /></td>
 <td><asp:TextBox ID="Telefono1" runat="server" MaxLength="10" />
 <ajaxToolkit:FilteredTextBoxExtender ID="Ftbe_Telefono1" runat="server" TargetControlID="Telefono1" FilterType="Numbers" /></td>
-<td><asp:DropDownList ID="DdlHist_Te_Tipo1" runat="server"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
-<td><asp:TextBox ID="TxtHist_Te_Extension1" runat="server" Columns="6" /></td>
+<td><asp:DropDownList ID="DdlHist_Te_Tipo1" runat="server" AutoPostBack="True"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
+<td><asp:TextBox ID="TxtHist_Te_Extension1" runat="server" Columns="6" Enabled="False" /></td>
 <td><asp:TextBox ID="Correo1" runat="server" /></td>
 </tr>
 <tr>
 <td><asp:Image ID="Image4" runat="server" ImageUrl="~/Images/telefono.png" AlternateText="2" /></td>
 <td><asp:TextBox ID="Telefono2" runat="server" MaxLength="10" />
 <ajaxToolkit:FilteredTextBoxExtender ID="Telefono2_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono2" FilterType="Numbers" /></td>
-<td><asp:DropDownList ID="DdlHist_Te_Tipo2" runat="server"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
-<td><asp:TextBox ID="TxtHist_Te_Extension2" runat="server" Columns="6" /></td>
+<td><asp:DropDownList ID="DdlHist_Te_Tipo2" runat="server" AutoPostBack="True"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
+<td><asp:TextBox ID="TxtHist_Te_Extension2" runat="server" Columns="6" Enabled="False" /></td>
 <td><asp:TextBox ID="Correo2" runat="server" /></td>
 </tr>
 <tr>
 <td><asp:Image ID="Image5" runat="server" ImageUrl="~/Images/telefono.png" AlternateText="3" /></td>
 <td><asp:TextBox ID="Telefono3" runat="server" MaxLength="10" />
 <ajaxToolkit:FilteredTextBoxExtender ID="Telefono3_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono3" FilterType="Numbers" /></td>
-<td><asp:DropDownList ID="DdlHist_Te_Tipo3" runat="server"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
-<td><asp:TextBox ID="TxtHist_Te_Extension3" runat="server" Columns="6" /></td>
+<td><asp:DropDownList ID="DdlHist_Te_Tipo3" runat="server" AutoPostBack="True"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
+<td><asp:TextBox ID="TxtHist_Te_Extension3" runat="server" Columns="6" Enabled="False" /></td>
 <td><asp:TextBox ID="Correo3" runat="server" /></td>
 </tr>
 <tr>
 <td><asp:Image ID="Image6" runat="server" ImageUrl="~/Images/telefono.png" AlternateText="4" /></td>
 <td><asp:TextBox ID="Telefono4" runat="server" MaxLength="10" />
 <ajaxToolkit:FilteredTextBoxExtender ID="Telefono4_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono4" FilterType="Numbers" /></td>
-<td><asp:DropDownList ID="DdlHist_Te_Tipo4" runat="server"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
-<td><asp:TextBox ID="TxtHist_Te_Extension4" runat="server" Columns="6" /></td>
+<td><asp:DropDownList ID="DdlHist_Te_Tipo4" runat="server" AutoPostBack="True"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
+<td><asp:TextBox ID="TxtHist_Te_Extension4" runat="server" Columns="6" Enabled="False" /></td>
 <td><asp:TextBox ID="Correo4" runat="server" /></td>
 </tr>
 <tr>
 <td><asp:Image ID="Image7" runat="server" ImageUrl="~/Images/telefono.png" AlternateText="5" /></td>
 <td><asp:TextBox ID="Telefono5" runat="server" MaxLength="10" />
 <ajaxToolkit:FilteredTextBoxExtender ID="Telefono5_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono5" FilterType="Numbers" /></td>
-<td><asp:DropDownList ID="DdlHist_Te_Tipo5" runat="server"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
-<td><asp:TextBox ID="TxtHist_Te_Extension5" runat="server" Columns="6" /></td>
+<td><asp:DropDownList ID="DdlHist_Te_Tipo5" runat="server" AutoPostBack="True"><asp:ListItem Text="Seleccione" Value="Seleccione" /></asp:DropDownList></td>
+<td><asp:TextBox ID="TxtHist_Te_Extension5" runat="server" Columns="6" Enabled="False" /></td>
 <td><asp:TextBox ID="Correo5" runat="server" /></td>
 </tr>
 </table>

@@ -48,6 +48,7 @@ Namespace AjaxControlToolkit
         Public Property CssClass As String
     End Class
 
+    <Flags>
     Public Enum FilterTypes
         Custom = 1
         Numbers = 2
