@@ -40,6 +40,22 @@ Partial Public Class NegociacionesVisitas
                 For Each Parentesco As String In {"Seleccione", "Titular", "Conyuge", "Padre", "Madre", "Hijo(a)", "Hermano(a)", "Otro Familiar", "Tercero"}
                     DdlParentesco.Items.Add(Parentesco)
                 Next
+            Case "GOTG"
+                PnlNS.Visible = True
+                LblNombreNS.Text = "Dato A Reestringir"
+                LblNombreNS.Visible = True
+                TxtNombreNS.Visible = True
+                LblFechaNS.Visible = True
+                TxtFechaNS.Visible = True
+                ImgFechaNS.Visible = True
+            Case "GOEL"
+                ' The credit's e-mails; LimpiarEspecial emptied the list.
+                PnlGO.Visible = True
+                DdlCorreoGO.DataTextField = "CORREO"
+                DdlCorreoGO.DataValueField = "CORREO"
+                DdlCorreoGO.DataSource = Class_MasterPage.Telefonos(Credito.PR_MC_CREDITO, "", "", "", "", 5, "", "")
+                DdlCorreoGO.DataBind()
+                DdlCorreoGO.Items.Insert(0, "Seleccione")
         End Select
         ' The results that ValidaEstructura checks against a scenario.
         DdlEscenario.Visible = Array.IndexOf({"DIIL", "GTRS", "INRS", "GTHU", "GTNC", "GTNM", "INAM", "INCT", "GOSA", "INHU"}, Codigo) >= 0

@@ -33,9 +33,21 @@ Namespace AjaxControlToolkit
             shown = False
         End Sub
 
+        ' Set when the page prerenders, before the popup's own controls do: a hidden popup's
+        ' controls (check boxes) then ask for no post data on the next postback, which the browser
+        ' could not send them.
+        Protected Overrides Sub OnInit(e As EventArgs)
+            MyBase.OnInit(e)
+            AddHandler Page.PreRender, Sub(s, a) Mostrar()
+        End Sub
+
         ' A popup shows only on the response in which the code asked for it, as on the client.
         Protected Overrides Sub OnPreRender(e As EventArgs)
             MyBase.OnPreRender(e)
+            Mostrar()
+        End Sub
+
+        Private Sub Mostrar()
             Dim popup As Control = NamingContainer.FindControl(PopupControlID)
             If popup IsNot Nothing Then popup.Visible = shown
         End Sub
