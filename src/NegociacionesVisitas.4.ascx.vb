@@ -76,7 +76,7 @@ Partial Public Class NegociacionesVisitas
                 ' Substring(0, 10) needs a short date string of at least ten characters. A shorter
                 ' culture format throws here and gives the generic message.
                 CadenaErrores = "La Fecha De Pago No Puede Ser Mayor A " + Now.AddDays(10).ToShortDateString.Substring(0, 10)
-            ElseIf Me.DdlTiposNegociaciones.SelectedItem.ToString() = "Pago Parcial" And FechaV < Now Then
+            ElseIf Me.DdlTiposNegociaciones.SelectedItem.ToString() = "Pago Parcial" And FechaV < Today Then
                 CadenaErrores = "La Fecha De Pago No Puede Ser Menor A " + Now.ToShortDateString.Substring(0, 10)
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTPP" And Me.TxtMontoPV.Text = "" Then
 

@@ -35,10 +35,9 @@ Partial Class NegociacionesVisitas
                 LblMsj.Text = "El Descuento No Puede Ser Mayor A " & LblDescuentoMaximo0.Text
                 MpuMensajes.Show()
             Else
-                ' Reduces the minimum-balance label by the typed percentage of
-                ' TxtPR_CF_COMPRASDISP. With a label of 10000, 5000 in that box and a discount of
-                ' 10, the label becomes 10000 - 500 = 9500.
-                LblMinSaldoNego0.Text = Math.Round(Val(Funciones.No_money(LblMinSaldoNego0.Text)) - Val(Funciones.No_money(TxtPR_CF_COMPRASDISP.Text)) * Val(TxtSaldoNegociado.Text) / 100, 2)
+                ' The balance after the typed percentage off TxtPR_CF_COMPRASDISP: 10000 with a
+                ' discount of 10 gives 10000 - 1000 = 9000.
+                LblMinSaldoNego0.Text = Math.Round(Val(Funciones.No_money(TxtPR_CF_COMPRASDISP.Text)) - Val(Funciones.No_money(TxtPR_CF_COMPRASDISP.Text)) * Val(TxtSaldoNegociado.Text) / 100, 2)
             End If
         Else
             ' A negotiated balance must lie between the minimum-balance label and the current
