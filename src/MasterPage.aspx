@@ -27,6 +27,7 @@
                 <asp:ListItem Value="" Text="(ninguna)" />
                 <asp:ListItem Value="Negociaciones.ascx" Text="Telefónica" />
                 <asp:ListItem Value="NegociacionesEpecialesV2.ascx" Text="Especial" />
+                <asp:ListItem Value="NegociacionesVisitas.ascx" Text="Visita" />
             </asp:DropDownList>
             <asp:Label ID="LblMensaje" runat="server" ForeColor="Red" />
         </p>
