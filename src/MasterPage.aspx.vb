@@ -73,6 +73,12 @@ Partial Public Class Principal
         Response.Redirect("MasterPage.aspx", False)
     End Sub
 
+    ' Mono indents a multi-line box's text after its new line, and a browser drops only the new line:
+    ' without indentation the text comes back as it was typed.
+    Protected Overrides Function CreateHtmlTextWriter(ByVal tw As IO.TextWriter) As HtmlTextWriter
+        Return New HtmlTextWriter(tw, "")
+    End Function
+
     Protected Sub BtnSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnSalir.Click
         ValidaLicencias(CType(Session("USUARIO"), USUARIO).Licencias, LblCat_Lo_Usuario.Text, "", Date.Now, 4)
         Session.Clear()

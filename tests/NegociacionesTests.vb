@@ -444,6 +444,8 @@ Public Class NegociacionesTests
         Assert.Equal("Promesa Vigente Para " & Dia(10) & " Por $10,000.00", P.T("LblPromesa"))
         Assert.Equal("10000.00|PFUS00|DAILY|1|1", Bd.Valor("SELECT monto || '|' || etiqueta || '|' || frecuencia || '|' || ultimo_pago || '|' || total_pagos FROM promesa_pagos WHERE credito = '2000000011'"))
         Assert.Equal("supervisor1", Bd.Valor("SELECT supervisor FROM gestiones WHERE credito = '2000000011' AND tipo_registro = '1'"))
+        ' The comment came back through four refused posts and is saved as it was typed.
+        Assert.Equal("Cliente liquida en una exhibicion", Bd.Valor("SELECT comentario FROM gestiones WHERE credito = '2000000011' AND tipo_registro = '1'"))
     End Sub
 
     <Fact>
