@@ -86,7 +86,7 @@ Partial Public Class Negociaciones
                 ' dd/MM/yyyy. A shorter culture format throws, and the Catch turns that into the
                 ' generic message.
                 Return "La Fecha De Pago No Puede Ser Mayor A " + Now.AddDays(10).ToShortDateString.Substring(0, 10)
-            ElseIf DdlTiposNegociaciones.SelectedItem.ToString = "Pago Parcial" And Fecha_max < Now Then
+            ElseIf DdlTiposNegociaciones.SelectedItem.ToString = "Pago Parcial" And Fecha_max < Today Then
                 Return "La Fecha De Pago No Puede Ser Menor A " + Now.ToShortDateString.Substring(0, 10)
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTPE" And TxtMontoPV.Text = "" Then
                 Return "Capture El Monto"

@@ -616,16 +616,17 @@ Public Class NegociacionesTests
         P.Direccion("IN")
         P.Calificar(1)
         P.Cambiar("DdlResultado_Gestion", P.Opcion("DdlResultado_Gestion", "INPE"))
-        Dim Datos As String() = {"TxtFechaPV", Dia6(5), "TxtMontoPV", "1500", "TxtMedioPV", "OXXO", "TxtSecPV", "123456", "TxtHist_Ge_Comentario", "Cliente reporta pago parcial"}
+        ' A payment dated today is accepted.
+        Dim Datos As String() = {"TxtFechaPV", Dia6(0), "TxtMontoPV", "1500", "TxtMedioPV", "OXXO", "TxtSecPV", "123456", "TxtHist_Ge_Comentario", "Cliente reporta pago parcial"}
         P.Enviar(Datos.Concat({"BtnGuardar", "Guardar"}).ToArray)
         Assert.Equal("Seleccione El Motivo De Contacto", P.T("LblMsj"))
         P.Enviar(Datos.Concat({"DdlMotivo_Contacto", P.Opcion("DdlMotivo_Contacto", "INAM"), "BtnGuardar", "Guardar"}).ToArray)
-        Assert.Equal("Promesa Vigente Para " & Dia(5) & " Por $1,500.00", P.T("LblPromesa"))
+        Assert.Equal("Promesa Vigente Para " & Dia(0) & " Por $1,500.00", P.T("LblPromesa"))
         Assert.Equal("IN|BLASTER RECIBIDO|AM|1|5587654321 IN Cliente se comunica por blaster recibido",
                      Bd.Valor("SELECT grupo || '|' || resultado || '|' || subcodigo || '|' || tipo_llamada || '|' || comentario FROM gestiones WHERE credito = '2000000005' AND tipo_registro = '0'"))
-        Assert.StartsWith("5587654321 IN PE 1500 " & Dia6(5) & " OXXO 123456 ", CStr(Bd.Valor("SELECT comentario FROM gestiones WHERE credito = '2000000005' AND tipo_registro = '1' AND subcodigo = 'PE'")))
-        Assert.Equal("123456|1500|" & Dia(5) & "|OXXO", Bd.Valor("SELECT numero || '|' || monto || '|' || fecha_pago || '|' || medio FROM pagos WHERE credito = '2000000005'"))
-        Assert.Equal("PP|PAGO PARCIAL|IN|1500.00|" & Dia(5), Bd.Valor("SELECT subcodigo || '|' || resultado || '|' || grupo || '|' || monto || '|' || to_char(fecha, 'DD/MM/YYYY') FROM promesa_pagos WHERE credito = '2000000005'"))
+        Assert.StartsWith("5587654321 IN PE 1500 " & Dia6(0) & " OXXO 123456 ", CStr(Bd.Valor("SELECT comentario FROM gestiones WHERE credito = '2000000005' AND tipo_registro = '1' AND subcodigo = 'PE'")))
+        Assert.Equal("123456|1500|" & Dia(0) & "|OXXO", Bd.Valor("SELECT numero || '|' || monto || '|' || fecha_pago || '|' || medio FROM pagos WHERE credito = '2000000005'"))
+        Assert.Equal("PP|PAGO PARCIAL|IN|1500.00|" & Dia(0), Bd.Valor("SELECT subcodigo || '|' || resultado || '|' || grupo || '|' || monto || '|' || to_char(fecha, 'DD/MM/YYYY') FROM promesa_pagos WHERE credito = '2000000005'"))
     End Sub
 
     <Fact>
