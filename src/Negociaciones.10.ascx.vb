@@ -550,7 +550,7 @@ Partial Public Class Negociaciones
         If V_Codigo.Substring(2, 2) = "RS" Then
             RsTelefonos()
         End If
-        PintarResultados()
+        Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub
 
     ''' <summary>
@@ -566,28 +566,7 @@ Partial Public Class Negociaciones
             LblNombreNS.Visible = PnlNS.Visible
             TxtNombreNS.Visible = PnlNS.Visible
         End If
-        PintarResultados()
+        Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub
 
-    ''' <summary>
-    ''' Colours the results by their third comma field (1 green, 2 red, 3 gray); item attributes
-    ''' are not kept across postbacks.
-    ''' </summary>
-    Sub PintarResultados()
-        Try
-            For Each Elemento As ListItem In DdlResultado_Gestion.Items
-                If Not Elemento.Value = "Seleccione" Then
-                    If Elemento.Value.Split(",")(2) = "1" Then
-                        Elemento.Attributes.Add("style", "background-color:green")
-                    ElseIf Elemento.Value.Split(",")(2) = "2" Then
-                        Elemento.Attributes.Add("style", "background-color:red")
-                    ElseIf Elemento.Value.Split(",")(2) = "3" Then
-                        Elemento.Attributes.Add("style", "background-color:gray")
-                    End If
-                End If
-            Next
-        Catch ex As Exception
-
-        End Try
-    End Sub
 End Class

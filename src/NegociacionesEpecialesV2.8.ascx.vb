@@ -269,7 +269,7 @@ Partial Public Class NegociacionesEpecialesV2
     ''' </summary>
     Protected Sub DdlHist_Te_Tipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DdlHist_Te_Tipo1.SelectedIndexChanged, DdlHist_Te_Tipo2.SelectedIndexChanged, DdlHist_Te_Tipo3.SelectedIndexChanged, DdlHist_Te_Tipo4.SelectedIndexChanged, DdlHist_Te_Tipo5.SelectedIndexChanged
         MpuTelefonos.Show()
-        ColorearResultados()
+        Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub
 #End Region
 
@@ -398,7 +398,7 @@ Partial Public Class NegociacionesEpecialesV2
             LblMontoPV.Visible = True
             TxtMontoPV.Visible = True
         End If
-        ColorearResultados()
+        Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub
 
     ''' <summary>
@@ -418,28 +418,7 @@ Partial Public Class NegociacionesEpecialesV2
             LblNombreNS.Visible = PnlNS.Visible
             TxtNombreNS.Visible = PnlNS.Visible
         End If
-        ColorearResultados()
-    End Sub
-
-    ''' <summary>
-    ''' The colours of the result items do not survive a postback: each handler sets them again.
-    ''' </summary>
-    Private Sub ColorearResultados()
-        Try
-            For Each li As ListItem In DdlResultado_Gestion.Items
-                If li.Value <> "Seleccione" Then
-                    If li.Value.Split(",")(2) = "1" Then
-                        li.Attributes.Add("style", "background-color:green")
-                    ElseIf li.Value.Split(",")(2) = "2" Then
-                        li.Attributes.Add("style", "background-color:red")
-                    ElseIf li.Value.Split(",")(2) = "3" Then
-                        li.Attributes.Add("style", "background-color:gray")
-                    End If
-                End If
-            Next
-        Catch ex As Exception
-
-        End Try
+        Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub
 #End Region
 

@@ -67,21 +67,7 @@ Partial Public Class NegociacionesVisitas
         Else
             ValidaDatos("0")
         End If
-        Try
-            Dim Items As ListItem
-            For Each Items In DdlResultado_Gestion.Items
-                If Items.Value <> "Seleccione" Then
-                    If Items.Value.Split(",")(2) = "1" Then
-                        Items.Attributes.Add("style", "background-color:green")
-                    ElseIf Items.Value.Split(",")(2) = "2" Then
-                        Items.Attributes.Add("style", "background-color:red")
-                    ElseIf Items.Value.Split(",")(2) = "3" Then
-                        Items.Attributes.Add("style", "background-color:gray")
-                    End If
-                End If
-            Next
-        Catch ex As Exception
-        End Try
+        Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub
 
     ''' <summary>

@@ -18,6 +18,25 @@ Public Module Class_MasterPage
         lista.Items(0).Selected = True
     End Sub
 
+    ' Colours the result items by the third field of their value (1 green, 2 red, 3 gray). Item
+    ' attributes do not survive a postback, so each handler that changes the page sets them again.
+    Public Sub ColorearResultados(ByVal lista As DropDownList)
+        Try
+            For Each Elemento As ListItem In lista.Items
+                If Elemento.Value <> "Seleccione" Then
+                    If Elemento.Value.Split(",")(2) = "1" Then
+                        Elemento.Attributes.Add("style", "background-color:green")
+                    ElseIf Elemento.Value.Split(",")(2) = "2" Then
+                        Elemento.Attributes.Add("style", "background-color:red")
+                    ElseIf Elemento.Value.Split(",")(2) = "3" Then
+                        Elemento.Attributes.Add("style", "background-color:gray")
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
     ' Mode 0: the credit's phones, table "Telefonos", 10 columns in the order the grids read them.
     ' Mode 1: a rating of phone p5, p4 = "Valido" or "NoValido".
     ' Modes 3 and 4: the contact-data validation p4 of a phone (p2 its field, p5 the phone) or of the
