@@ -106,12 +106,11 @@ Partial Public Class NegociacionesEpecialesV2
                 callid = System.Web.HttpContext.Current.Session("llamada")
             End If
 
-            ' This block sets typeCall again from session alone, so only a session value of 1
-            ' gives inbound here, whatever the dropdown says. v_Negociacion and v_Proceso keep the
+            ' This block sets typeCall again from the dialer's session value; without one, typeCall
+            ' keeps the dropdown's choice from the first block. v_Negociacion and v_Proceso keep the
             ' values from the first block. Or evaluates every comparison, and an exception
             ' anywhere in this Try leaves the values as they stood before it.
             If (System.Web.HttpContext.Current.Session("typeCall") Is Nothing Or System.Web.HttpContext.Current.Session("typeCall") = "null" Or System.Web.HttpContext.Current.Session("typeCall") = "undefined") Then
-                typeCall = 0
             Else
                 If (System.Web.HttpContext.Current.Session("typeCall") = 2) Then
                     typeCall = 0

@@ -265,9 +265,14 @@ Partial Public Class NegociacionesEpecialesV2
     End Sub
 
     ''' <summary>
-    ''' The type lists sit in the popup, and their postback would close it: it is shown again.
+    ''' Only an "Oficina" phone takes an extension. The type lists sit in the popup, and their
+    ''' postback would close it: it is shown again.
     ''' </summary>
     Protected Sub DdlHist_Te_Tipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DdlHist_Te_Tipo1.SelectedIndexChanged, DdlHist_Te_Tipo2.SelectedIndexChanged, DdlHist_Te_Tipo3.SelectedIndexChanged, DdlHist_Te_Tipo4.SelectedIndexChanged, DdlHist_Te_Tipo5.SelectedIndexChanged
+        Dim DdlTipo As DropDownList = CType(sender, DropDownList)
+        Dim TxtExt As TextBox = CType(Me.FindControl("TxtHist_Te_Extension" & DdlTipo.ID.Substring(DdlTipo.ID.Length - 1)), TextBox)
+        TxtExt.Enabled = (DdlTipo.SelectedValue = "Oficina")
+        If Not TxtExt.Enabled Then TxtExt.Text = ""
         MpuTelefonos.Show()
         Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub

@@ -620,7 +620,7 @@
                     <ajaxToolkit:FilteredTextBoxExtender ID="Ftbe_Telefono1" runat="server" TargetControlID="Telefono1" FilterType="Numbers" />
                 </td>
                 <td><asp:DropDownList ID="DdlHist_Te_Tipo1" runat="server" AutoPostBack="True"></asp:DropDownList></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension1" runat="server"></asp:TextBox></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension1" runat="server" Enabled="False"></asp:TextBox></td>
                 <td><asp:TextBox ID="Correo1" runat="server"></asp:TextBox></td>
             </tr>
             <tr>
@@ -630,7 +630,7 @@
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono2_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono2" FilterType="Numbers" />
                 </td>
                 <td><asp:DropDownList ID="DdlHist_Te_Tipo2" runat="server" AutoPostBack="True"></asp:DropDownList></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension2" runat="server"></asp:TextBox></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension2" runat="server" Enabled="False"></asp:TextBox></td>
                 <td><asp:TextBox ID="Correo2" runat="server"></asp:TextBox></td>
             </tr>
             <tr>
@@ -640,7 +640,7 @@
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono3_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono3" FilterType="Numbers" />
                 </td>
                 <td><asp:DropDownList ID="DdlHist_Te_Tipo3" runat="server" AutoPostBack="True"></asp:DropDownList></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension3" runat="server"></asp:TextBox></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension3" runat="server" Enabled="False"></asp:TextBox></td>
                 <td><asp:TextBox ID="Correo3" runat="server"></asp:TextBox></td>
             </tr>
             <tr>
@@ -650,7 +650,7 @@
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono4_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono4" FilterType="Numbers" />
                 </td>
                 <td><asp:DropDownList ID="DdlHist_Te_Tipo4" runat="server" AutoPostBack="True"></asp:DropDownList></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension4" runat="server"></asp:TextBox></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension4" runat="server" Enabled="False"></asp:TextBox></td>
                 <td><asp:TextBox ID="Correo4" runat="server"></asp:TextBox></td>
             </tr>
             <tr>
@@ -660,7 +660,7 @@
                     <ajaxToolkit:FilteredTextBoxExtender ID="Telefono5_FilteredTextBoxExtender" runat="server" TargetControlID="Telefono5" FilterType="Numbers" />
                 </td>
                 <td><asp:DropDownList ID="DdlHist_Te_Tipo5" runat="server" AutoPostBack="True"></asp:DropDownList></td>
-                <td><asp:TextBox ID="TxtHist_Te_Extension5" runat="server"></asp:TextBox></td>
+                <td><asp:TextBox ID="TxtHist_Te_Extension5" runat="server" Enabled="False"></asp:TextBox></td>
                 <td><asp:TextBox ID="Correo5" runat="server"></asp:TextBox></td>
             </tr>
         </table>

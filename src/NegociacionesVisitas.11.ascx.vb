@@ -85,10 +85,10 @@ Partial Public Class NegociacionesVisitas
             PnlIl.Visible = False
             DdlMotivoIl.SelectedValue = "Seleccione"
         End If
-        If Codigo = "GOSA" And DdlEscenario.SelectedValue = "Escenario 2" Then
-            PnlNS.Visible = True
-            LblNombreNS.Visible = True
-            TxtNombreNS.Visible = True
+        If Codigo = "GOSA" Then
+            PnlNS.Visible = (DdlEscenario.SelectedValue = "Escenario 2")
+            LblNombreNS.Visible = PnlNS.Visible
+            TxtNombreNS.Visible = PnlNS.Visible
         End If
     End Sub
 

@@ -47,6 +47,10 @@ Public Class EspecialesTests
         Return N.Html.Contains("id=""" & Prefijo(N) & "_" & Id.Replace("$", "_") & """")
     End Function
 
+    Private Shared Function Deshabilitado(ByVal N As Navegador, ByVal Id As String) As Boolean
+        Return Regex.Match(N.Html, "<input\b[^>]*\bid=""" & Prefijo(N) & "_" & Id & """[^>]*>").Value.Contains("disabled=""disabled""")
+    End Function
+
     ' The texts of a list's items.
     Private Shared Function Opciones(ByVal N As Navegador, ByVal Lista As String) As String()
         Dim Sel As Match = Regex.Match(N.Html, "<select[^>]*id=""" & Prefijo(N) & "_" & Lista & """.*?</select>", RegexOptions.Singleline)
@@ -303,7 +307,13 @@ Public Class EspecialesTests
         Cambiar(N, "DdlTiposNegociaciones", "PP")
         LlamarAlPrimerTelefono(N)
         Cambiar(N, "DdlInformacion_Adicional", Opcion(N, "DdlInformacion_Adicional", "GOIA"))
-        Cambiar(N, "DdlHist_Te_Tipo1", "Celular", "Telefono1", "5511112222")
+        Assert.True(Deshabilitado(N, "TxtHist_Te_Extension1"))
+        Cambiar(N, "DdlHist_Te_Tipo1", "Oficina", "Telefono1", "5511112222")
+        Assert.False(Deshabilitado(N, "TxtHist_Te_Extension1"))
+        Assert.True(Deshabilitado(N, "TxtHist_Te_Extension2"))
+        Cambiar(N, "DdlHist_Te_Tipo1", "Celular", "TxtHist_Te_Extension1", "123")
+        Assert.True(Deshabilitado(N, "TxtHist_Te_Extension1"))
+        Assert.Equal("", Texto(N, "TxtHist_Te_Extension1"))
         Assert.Equal("Información Adicional", Texto(N, "LblTituloTelefonos"))
         Enviar(N, "Correo1", "nuevo@example.com", "BtnAceptarTelefonos", "Aceptar")
         Assert.False(Hay(N, "LblTituloTelefonos"))
@@ -406,6 +416,19 @@ Public Class EspecialesTests
         Assert.Equal("1500.00|" & Dia(3, "yyyy-MM-dd") & "|GT|PAGO PARCIAL ESPECIAL|PP|1|GT PP  1500|" & Dia(3, "ddMMyy") & " CLIENTE DEJA UN PAGO PARCIAL",
                      Bd.Valor("SELECT concat_ws('|', monto, fecha, grupo, resultado, subcodigo, total_pagos, comentario) FROM promesa_pagos WHERE credito = '4000000004'"))
         Assert.Equal("GT|PROMESA DE PAGO|CLIENTE DEJA UN PAGO PARCIAL", Bd.Valor("SELECT concat_ws('|', grupo, resultado, comentario) FROM gestiones WHERE credito = '4000000004'"))
+    End Sub
+
+    <Fact>
+    Public Sub Contacto_entrante_sin_marcador_guarda_su_motivo()
+        Dim N As Navegador = Abrir("4000000011")
+        Cambiar(N, "DdlTiposNegociaciones", "PP")
+        Cambiar(N, "RblHist_Ge_Inoutbound", "IN")
+        Enviar(N, "GvCalTelefonos$ctl02$ImgValido.x", "1")
+        Cambiar(N, "DdlResultado_Gestion", Opcion(N, "DdlResultado_Gestion", "INDE"))
+        Enviar(N, "DdlMotivo_Contacto", Opcion(N, "DdlMotivo_Contacto", "INAM"), "TxtHist_Ge_Comentario", "CLIENTE LLAMA SIN EMPLEO", "TxtMontoPV", "900", "TxtFechaPV", Dia(3, "ddMMyy"), "BtnGuardar", "Guardar")
+
+        Assert.EndsWith("/MasterPage.aspx", N.Url)
+        Assert.Equal("0:BLASTER RECIBIDO:1,1:DESEMPLEO:1", Bd.Valor("SELECT string_agg(concat_ws(':', tipo_registro, resultado, tipo_llamada), ',' ORDER BY id) FROM gestiones WHERE credito = '4000000011'"))
     End Sub
 
     <Fact>

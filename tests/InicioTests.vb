@@ -80,6 +80,19 @@ Public Class InicioTests
     End Sub
 
     <Fact>
+    Public Sub Un_error_de_la_pagina_deja_su_correo_en_la_carpeta_de_Web_config()
+        Dim Carpeta As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "src", "Correo")
+        Dim Antes As Integer = If(IO.Directory.Exists(Carpeta), IO.Directory.GetFiles(Carpeta, "*.eml").Length, 0)
+        Dim N As New Navegador
+        N.Abrir("AdminSesion.aspx")
+        Dim Correos As String() = IO.Directory.GetFiles(Carpeta, "*.eml")
+        Assert.Equal(Antes + 1, Correos.Length)
+        Dim Correo As String = IO.File.ReadAllText(Correos.OrderBy(Function(f) IO.File.GetLastWriteTimeUtc(f)).Last)
+        Assert.Contains("Subject: Error en AdminSesion.aspx - Page_PreInit", Correo)
+        Assert.Contains("System.NullReferenceException", Correo)
+    End Sub
+
+    <Fact>
     Public Sub Mantener_sesion_responde_Hola_con_sesion_abierta_y_Bye_sin_ella()
         Dim N As Navegador = Navegador.Entrar("admin1")
         N.Pedir("AdminSesion.aspx/KeepActiveSession", "{""Usuario"":""admin1""}", "application/json; charset=utf-8")

@@ -73,6 +73,15 @@ Public Class VisitasTests
     End Sub
 
     <Fact>
+    Public Sub Cese_de_gestion_pide_el_nombre_solo_en_el_escenario_2()
+        Dim N As Navegador = PagoParcial("1000000005", "CESE DE GESTION")
+        N.Cambiar(C(N, "DdlEscenario"), "Escenario 2")
+        Assert.Contains(C(N, "TxtNombreNS"), N.Html)
+        N.Cambiar(C(N, "DdlEscenario"), "Escenario 1")
+        Assert.DoesNotContain(C(N, "TxtNombreNS"), N.Html)
+    End Sub
+
+    <Fact>
     Public Sub Cancelar_la_promesa_vigente_pide_supervisor()
         Dim N As Navegador = Visita("3000000004")
         Assert.StartsWith("Promesa Vigente Para ", T(N, "LblPromesa"))

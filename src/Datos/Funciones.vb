@@ -64,9 +64,12 @@ Public Module Funciones
                 Mensaje.Subject = "Error en " & Pagina & " - " & Evento
                 Mensaje.Body = "Usuario: " & Usuario & vbCrLf & "Cuenta: " & Cuenta & vbCrLf & "Captura: " & Captura & vbCrLf & vbCrLf & ex.ToString
                 Using Smtp As New SmtpClient
-                    ' Web.config names the pickup folder relative to the site.
-                    If Smtp.DeliveryMethod = SmtpDeliveryMethod.SpecifiedPickupDirectory AndAlso Not IO.Path.IsPathRooted(Smtp.PickupDirectoryLocation) Then
-                        Smtp.PickupDirectoryLocation = IO.Directory.CreateDirectory(StrRuta() & Smtp.PickupDirectoryLocation).FullName
+                    ' Mono's SmtpClient takes only the network settings of Web.config: its delivery
+                    ' method and pickup folder, relative to the site, are read here.
+                    Dim Cfg As Net.Configuration.SmtpSection = Configuration.ConfigurationManager.GetSection("system.net/mailSettings/smtp")
+                    If Cfg.DeliveryMethod = SmtpDeliveryMethod.SpecifiedPickupDirectory Then
+                        Smtp.DeliveryMethod = Cfg.DeliveryMethod
+                        Smtp.PickupDirectoryLocation = IO.Directory.CreateDirectory(IO.Path.Combine(StrRuta(), Cfg.SpecifiedPickupDirectory.PickupDirectoryLocation)).FullName
                     End If
                     Smtp.Send(Mensaje)
                 End Using
