@@ -269,10 +269,7 @@ Partial Public Class NegociacionesEpecialesV2
     ''' postback would close it: it is shown again.
     ''' </summary>
     Protected Sub DdlHist_Te_Tipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DdlHist_Te_Tipo1.SelectedIndexChanged, DdlHist_Te_Tipo2.SelectedIndexChanged, DdlHist_Te_Tipo3.SelectedIndexChanged, DdlHist_Te_Tipo4.SelectedIndexChanged, DdlHist_Te_Tipo5.SelectedIndexChanged
-        Dim DdlTipo As DropDownList = CType(sender, DropDownList)
-        Dim TxtExt As TextBox = CType(Me.FindControl("TxtHist_Te_Extension" & DdlTipo.ID.Substring(DdlTipo.ID.Length - 1)), TextBox)
-        TxtExt.Enabled = (DdlTipo.SelectedValue = "Oficina")
-        If Not TxtExt.Enabled Then TxtExt.Text = ""
+        Class_MasterPage.HabilitarExtension(sender)
         MpuTelefonos.Show()
         Class_MasterPage.ColorearResultados(DdlResultado_Gestion)
     End Sub

@@ -97,14 +97,7 @@ Partial Public Class NegociacionesVisitas
     ''' closes on every postback, so it is shown again.
     ''' </summary>
     Protected Sub DdlHist_Te_Tipo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DdlHist_Te_Tipo1.SelectedIndexChanged, DdlHist_Te_Tipo2.SelectedIndexChanged, DdlHist_Te_Tipo3.SelectedIndexChanged, DdlHist_Te_Tipo4.SelectedIndexChanged, DdlHist_Te_Tipo5.SelectedIndexChanged
-        Dim DdlTipo As DropDownList = CType(sender, DropDownList)
-        Dim TxtExtension As TextBox = CType(FindControl("TxtHist_Te_Extension" & DdlTipo.ID.Substring(DdlTipo.ID.Length - 1)), TextBox)
-        If DdlTipo.SelectedValue = "Oficina" Then
-            TxtExtension.Enabled = True
-        Else
-            TxtExtension.Text = ""
-            TxtExtension.Enabled = False
-        End If
+        Class_MasterPage.HabilitarExtension(sender)
         MpuTelefonos.Show()
     End Sub
 

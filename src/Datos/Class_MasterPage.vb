@@ -18,6 +18,14 @@ Public Module Class_MasterPage
         lista.Items(0).Selected = True
     End Sub
 
+    ' Only an "Oficina" phone takes an extension (ValidaTelefono): the extension box of the type
+    ' list's row (TxtHist_Te_Extension1-5) is enabled for it, and disabled and emptied otherwise.
+    Public Sub HabilitarExtension(ByVal DdlTipo As DropDownList)
+        Dim TxtExt As TextBox = CType(DdlTipo.NamingContainer.FindControl("TxtHist_Te_Extension" & DdlTipo.ID.Substring(DdlTipo.ID.Length - 1)), TextBox)
+        TxtExt.Enabled = (DdlTipo.SelectedValue = "Oficina")
+        If Not TxtExt.Enabled Then TxtExt.Text = ""
+    End Sub
+
     ' Colours the result items by the third field of their value (1 green, 2 red, 3 gray). Item
     ' attributes do not survive a postback, so each handler that changes the page sets them again.
     Public Sub ColorearResultados(ByVal lista As DropDownList)
