@@ -48,7 +48,7 @@ Public Class EspecialesTests
     End Function
 
     Private Shared Function Deshabilitado(ByVal N As Navegador, ByVal Id As String) As Boolean
-        Return Regex.Match(N.Html, "<input\b[^>]*\bid=""" & Prefijo(N) & "_" & Id & """[^>]*>").Value.Contains("disabled=""disabled""")
+        Return N.Deshabilitado(Prefijo(N) & "_" & Id)
     End Function
 
     ' The texts of a list's items.

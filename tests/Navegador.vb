@@ -108,6 +108,11 @@ Public Class Navegador
         Return WebUtility.HtmlDecode(Regex.Replace(Html.Substring(M.Index + M.Length, Cierre - M.Index - M.Length), "<[^>]+>", "")).Trim
     End Function
 
+    ' The box or list with that id is rendered disabled.
+    Public Function Deshabilitado(ByVal Id As String) As Boolean
+        Return Regex.Match(Html, "<(input|select)\b[^>]*\bid=""" & Id & """[^>]*>").Value.Contains("disabled=""disabled""")
+    End Function
+
     ' A new browser logged in as that demo user (the password equals the login).
     Public Shared Function Entrar(ByVal Usuario As String) As Navegador
         Dim N As New Navegador

@@ -45,7 +45,7 @@ Public Class NegociacionesTests
         End Function
 
         Public Function Deshabilitado(ByVal Id As String) As Boolean
-            Return Regex.Match(N.Html, "<(input|select)\b[^>]*\bid=""" & Pre & "_" & Id & """[^>]*>").Value.Contains("disabled=""disabled""")
+            Return N.Deshabilitado(Pre & "_" & Id)
         End Function
 
         ' The values of a list's options.
