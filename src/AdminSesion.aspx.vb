@@ -37,6 +37,7 @@ Partial Public Class AdminSesion
                             Session.Clear()
                             Session.Abandon()
                             Response.Redirect("ExpiroSesion.aspx", False)
+                            Exit Sub
                         End If
                         LlenarGv()
                     End If
@@ -57,6 +58,7 @@ Partial Public Class AdminSesion
 
 
     Protected Sub ImgDesconectar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        If Session("USUARIO") Is Nothing OrElse CType(Session("USUARIO"), USUARIO).CAT_LO_MSESSION = 0 Then Exit Sub
         Dim ImgDesconectar As ImageButton = CType(sender, ImageButton)
         Dim Row As GridViewRow
         Dim Lblusuario As Label
@@ -155,6 +157,7 @@ Partial Public Class AdminSesion
             Session.Clear()
             Session.Abandon()
             Response.Redirect("LogIn.aspx", False)
+            Exit Sub
         End Try
         Try
             Dim U As USUARIO = CType(Session("Usuario"), USUARIO)
