@@ -33,6 +33,7 @@ Public Class InformacionFinanciera
                 Session.Abandon()
                 Response.Redirect("ExpiroSesion.aspx")
             End If
+        Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             SendMail("Page_Load", ex, , , LblCat_Lo_Usuario.Text)
         End Try
