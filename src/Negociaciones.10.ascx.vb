@@ -384,17 +384,19 @@ Partial Public Class Negociaciones
             GvRSTelefonos.DataBind()
             ' Only column 0 is shown. The header and every row must hide the same cells or the
             ' columns misalign, and the phone query must return at least eleven columns.
-            GvRSTelefonos.HeaderRow.Cells(1).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(2).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(3).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(4).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(5).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(6).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(7).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(8).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(9).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(10).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(0).Text = "Restricción De Telefonos"
+            If GvRSTelefonos.HeaderRow IsNot Nothing Then
+                GvRSTelefonos.HeaderRow.Cells(1).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(2).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(3).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(4).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(5).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(6).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(7).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(8).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(9).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(10).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(0).Text = "Restricción De Telefonos"
+            End If
             For Each fila As GridViewRow In GvRSTelefonos.Rows
                 fila.Cells(1).Visible = False
                 fila.Cells(2).Visible = False
