@@ -146,9 +146,9 @@ Partial Public Class Negociaciones
         Else
             Dim ContadorVariable As Integer = 0
             Dim Bandera As Integer = 0
-            ' This starts at 2 so that, when the e-mail grid has no rows, the "select at least
-            ' one" error below cannot fire, even if no phone row is checked.
-            Dim ContadorVariableCorreos As Integer = 2
+            ' This starts at 0 so that, when the e-mail grid has no rows, the "select at least
+            ' one" error below fires if no phone row is checked.
+            Dim ContadorVariableCorreos As Integer = 0
             Dim BanderaCorreo As Integer = 0
             For Each Fila As GridViewRow In GvRSTelefonos.Rows
                 Dim Cbx As CheckBox = CType(Fila.FindControl("CbxRS"), CheckBox)
