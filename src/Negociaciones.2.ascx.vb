@@ -36,6 +36,7 @@ Partial Public Class Negociaciones
             Me.PnlNeGociacion.Visible = False
             Me.PnlNegoVigente.Visible = False
         Else
+            If Cliente Is Nothing Then Exit Sub
             ' A withdrawn account shows neither panel.
             If Cliente.PR_MC_ESTATUS = "Retirada" Then
                 Me.PnlNeGociacion.Visible = False
