@@ -70,7 +70,7 @@ Partial Class Negociaciones
                 End If
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DILQ" Then
                 'reparar digitos del telefono de captura libre
-                comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & NVL_VB(TxtAgenciaDI.Text) & " " & NVL_VB(TxtFechaDI.Text) & " " & NVL_VB(TxtMontoDI.Text) & " " & NVL_VB(TxtMedioDI.Text) & V_Comentario
+                comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & NVL_VB(TxtAgenciaDI.Text) & " " & NVL_VB(TxtFechaDI.Text) & " " & NVL_VB(TxtMontoDI.Text) & " " & NVL_VB(TxtMedioDI.Text) & " " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTAM" Then
                 ' SelectedItem.ToString saves the item's display text, not its code, so renaming
                 ' the list item changes the saved history text. GTBZ, GTPA and INPA follow the
@@ -256,7 +256,7 @@ Partial Class Negociaciones
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTID" Then    'Incertidumbre laboral 
                 comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " Incertidumbre laboral  " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GDID" Then    'Incertidumbre laboral 
-                comentario = " GD No se ajusta a las necesidades económicas " & TxtFechaNS.Text & " " & V_Comentario
+                comentario = " GD Incertidumbre laboral " & TxtFechaNS.Text & " " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "INDM" Then    'IN Desempleo mayor 
                 comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " IN Desempleo mayor  " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTDM" Then    ' Desempleo mayor 
@@ -274,7 +274,7 @@ Partial Class Negociaciones
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTDS" Then
                 comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " Disminución de sueldo  " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GDDS" Then
-                comentario = " GT Disminución de sueldo " & TxtFechaNS.Text & " " & V_Comentario
+                comentario = " GD Disminución de sueldo " & TxtFechaNS.Text & " " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "INAT" Then
                 comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " IN Gastos con Terceros  " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTAT" Then
