@@ -345,12 +345,12 @@ Partial Public Class Negociaciones
             pagos = GvCalendario.Rows.Count
             Dim contador As Integer = 1
             Dim last As Integer = 0
-            ' coment is built before SaldoReal is replaced two lines down. The note therefore
-            ' carries the panel amount, while every saved row carries LblSaldoReal. Unlike the
+            ' SaldoReal is replaced before coment is built, so the note and every saved row
+            ' carry LblSaldoReal. Unlike the
             ' 12-month note, TxtHist_Ge_Comentario is not appended.
-            coment = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & tipo_contacto & " P " & SaldoReal & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes "
             Dim Primerpag As Integer = GvCalendario.Rows.Count - 1
             SaldoReal = LblSaldoReal.Text
+            coment = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & tipo_contacto & " P " & SaldoReal & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes "
             For Each fila As GridViewRow In GvCalendario.Rows
                 If fila.RowIndex = Primerpag Then
                     last = 1
@@ -390,8 +390,8 @@ Partial Public Class Negociaciones
                 Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtPagoInicialU.Text, TxtFechaPagoInicialU.Text, UsuarioActual.CAT_LO_USUARIO, "Negociacion", 1, "Telefonica", LblPR_CA_AGENCIA.Text, "PR", "NEGOCIACIÓN", owner_phone, "", coment, "", Telefono, 0, LblPR_MC_CODIGO.Text, 0, "", LblEtiquetaNego.Text, "", "DAILY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), SaldoReal, "", Correo, V_orden, llamada, telefono_usado, 2)
                 Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtMontoPagosU.Text, TxtFechaPagoU.Text, UsuarioActual.CAT_LO_USUARIO, "Negociacion", 2, "Telefonica", LblPR_CA_AGENCIA.Text, "PR", "NEGOCIACIÓN", owner_phone, "", coment, "", Telefono, 0, LblPR_MC_CODIGO.Text, 1, "", LblEtiquetaNego.Text, "", "DAILY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), SaldoReal, "", Correo, V_orden, llamada, telefono_usado, 2)
                 pagos = "2"
-                dt.Rows.Add(TxtPagoInicialU.Text, TxtFechaPagoInicialU.Text)
-                dt.Rows.Add(TxtMontoPagosU.Text, TxtFechaPagoU.Text)
+                dt.Rows.Add(TxtFechaPagoInicialU.Text, TxtPagoInicialU.Text)
+                dt.Rows.Add(TxtFechaPagoU.Text, TxtMontoPagosU.Text)
             End If
         ElseIf DdlTiposNegociaciones.SelectedItem.ToString = "Plan De Pagos Sin Quita De Capital" Then
             tipoPago = "PAYMENT PLAN"
