@@ -200,7 +200,7 @@ Partial Class Negociaciones
             End If
 
             If V_Mensaje = "OK" Then 'Validacion de fechas
-                If TxtFechaInicial90.Text = TxtInicial90.Text Then
+                If TxtFechaInicial90.Text = TxtFecha190.Text Then
                     V_Mensaje = "La Fecha Del Pago Inicial Igual A La Fecha De Primer Pago (3)=(4)"
                 ElseIf TxtPago390.Text <> "" And TxtFecha390.Text <> "" And TxtPago290.Text <> "" And TxtFecha290.Text <> "" Then ' si hay 4 pagos
                     ' The array is used from index 1, so V_Fecha(i - 1) always holds the previous
@@ -414,7 +414,7 @@ Partial Class Negociaciones
             End If
 
             If V_Mensaje = "OK" Then 'Validacion de fechas
-                If TxtFechaInicial90.Text = TxtInicial90.Text Then
+                If TxtFechaInicial90.Text = TxtFecha190.Text Then
                     V_Mensaje = "La Fecha Del Pago Inicial Igual A La Fecha De Primer Pago (3)=(4)"
                 ElseIf TxtPago390.Text <> "" And TxtFecha390.Text <> "" And TxtPago290.Text <> "" And TxtFecha290.Text <> "" Then ' si hay 4 pagos
                     Dim V_Fecha(4) As Date
