@@ -476,7 +476,7 @@ Partial Public Class Negociaciones
 
                 Else
                     ImgNoValido.ToolTip = (Val(ImgNoValido.ToolTip.ToString.Split(",")(0)) + 1) & ",Último Calificación " & Now.ToShortDateString
-                    If (Val(ImgNoValido.ToolTip.ToString.Split(",")(0)) + 1) > Val(ImgValido.ToolTip.ToString.Split(",")(0)) Then
+                    If Val(ImgNoValido.ToolTip.ToString.Split(",")(0)) > Val(ImgValido.ToolTip.ToString.Split(",")(0)) Then
                         ImgLike.Visible = False
                         ImgNoLike.Visible = True
                     End If
