@@ -521,8 +521,8 @@ Partial Class NegociacionesEpecialesV2
 
                 V_Secuencia = "2"
 
-                Rs.Rows.Add(TxtPagoInicialU.Text, TxtFechaPagoInicialU.Text)
-                Rs.Rows.Add(TxtMontoPagosU.Text, TxtFechaPagoU.Text)
+                Rs.Rows.Add(TxtFechaPagoInicialU.Text, TxtPagoInicialU.Text)
+                Rs.Rows.Add(TxtFechaPagoU.Text, TxtMontoPagosU.Text)
 
                 Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtPagoInicialU.Text, TxtFechaPagoInicialU.Text, usuario.CAT_LO_USUARIO, "Negociacion", "1", "Telefonica",
                 LblPR_CA_AGENCIA.Text, "PR",
