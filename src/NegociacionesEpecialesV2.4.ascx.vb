@@ -329,9 +329,9 @@ Partial Public Class NegociacionesEpecialesV2
                 Dset1 = Class_Negociaciones.LlenarElementosNego(TxtFechaInicialPay.Text, TxtFechaMenPay.Text, Lp, 1)
                 Dr.Item(0) = Dset1.Tables("ELEMENTOS").Rows(0).Item("Fecha")
                 ' The last payment absorbs the rest. Example: balance 10000, down payment 2000,
-                ' monthly 1000, N = 6 gives 10000 - (1000 * 5 + 2000) = 3000. Val reads only the
-                ' leading number, so "1,000" counts as 1.
-                Restante = No_money(SaldoPagar) - ((Val(TxtMontoMenPay.Text) * (Val(DdlCat_Ne_Num_Pagos.SelectedValue) - 1)) + Val(TxtInicialPay.Text))
+                ' monthly 1000, N = 6 gives 10000 - (1000 * 5 + 2000) = 3000. The amounts are read
+                ' in full, so "1,000" counts as 1000.
+                Restante = No_money(SaldoPagar) - ((CDbl(TxtMontoMenPay.Text) * (Val(DdlCat_Ne_Num_Pagos.SelectedValue) - 1)) + CDbl(TxtInicialPay.Text))
                 Dr.Item(1) = Restante
                 SaldoCalendario = SaldoCalendario + Restante
                 ' Only this balancing amount is compared against 500 here.
