@@ -64,8 +64,8 @@ Partial Public Class NegociacionesEpecialesV2
             Else
                 If RblTipo.SelectedValue = "Descuento" Then
                     ' Comparing a Double with label text makes VB convert the text to a number.
-                    ' The sum is not rounded here, so it must equal the label value exactly.
-                    If Val(TxtMontoPagosU.Text) + Val(TxtPagoInicialU.Text) <> LblMinSaldoNego0.Text Then
+                    ' The sum is rounded to 2 decimals before it is compared with the label value.
+                    If Math.Round(Val(TxtMontoPagosU.Text) + Val(TxtPagoInicialU.Text), 2) <> LblMinSaldoNego0.Text Then
                         Resp = "La suma De Los Pagos No Coincide Con El Saldo Negociado " + LblMinSaldoNego0.Text + " (2)"
                     End If
                     If TxtMontoPagosU.Text = "0" Then
