@@ -136,6 +136,7 @@ Partial Public Class NegociacionesEpecialesV2
             ImgVerRS.Visible = False
             LblHist_Ge_Telefono.Visible = False
             TxtHist_Ge_Telefono.Visible = False
+            ValidaDatos(0)
         ElseIf RblHist_Ge_Inoutbound.SelectedIndex = 1 Then
             Class_MasterPage.LlenarElementosMaster(DdlMotivo_Contacto, RblHist_Ge_Inoutbound.SelectedValue, R_Credito.PR_MC_PRODUCTO, R_UsuarioLogeado.CAT_LO_PERFIL, "1,3", "2,3", 1)
 
@@ -305,32 +306,34 @@ Partial Public Class NegociacionesEpecialesV2
             LblTituloTelefonos.Text = "Restricción De Telefonos"
             GvRSTelefonos.DataSource = R_Dts
             GvRSTelefonos.DataBind()
-            ' Only column 0 is shown. Columns 1 to 10 are hidden on the header and on every row
-            ' alike so the cells stay aligned, which needs at least eleven bound columns.
-            GvRSTelefonos.HeaderRow.Cells(1).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(2).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(3).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(4).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(5).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(6).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(7).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(8).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(9).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(10).Visible = False
-            GvRSTelefonos.HeaderRow.Cells(0).Text = "Restricción De Telefonos"
-            For Each R_Fila As GridViewRow In GvRSTelefonos.Rows
-                R_Fila.Cells(1).Visible = False
-                R_Fila.Cells(2).Visible = False
-                R_Fila.Cells(3).Visible = False
-                R_Fila.Cells(4).Visible = False
-                R_Fila.Cells(5).Visible = False
-                R_Fila.Cells(6).Visible = False
-                R_Fila.Cells(7).Visible = False
-                R_Fila.Cells(8).Visible = False
-                R_Fila.Cells(9).Visible = False
-                R_Fila.Cells(10).Visible = False
+            If R_Dts.Tables(0).Rows.Count > 0 Then
+                ' Only column 0 is shown. Columns 1 to 10 are hidden on the header and on every row
+                ' alike so the cells stay aligned, which needs at least eleven bound columns.
+                GvRSTelefonos.HeaderRow.Cells(1).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(2).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(3).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(4).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(5).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(6).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(7).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(8).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(9).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(10).Visible = False
+                GvRSTelefonos.HeaderRow.Cells(0).Text = "Restricción De Telefonos"
+                For Each R_Fila As GridViewRow In GvRSTelefonos.Rows
+                    R_Fila.Cells(1).Visible = False
+                    R_Fila.Cells(2).Visible = False
+                    R_Fila.Cells(3).Visible = False
+                    R_Fila.Cells(4).Visible = False
+                    R_Fila.Cells(5).Visible = False
+                    R_Fila.Cells(6).Visible = False
+                    R_Fila.Cells(7).Visible = False
+                    R_Fila.Cells(8).Visible = False
+                    R_Fila.Cells(9).Visible = False
+                    R_Fila.Cells(10).Visible = False
 
-            Next
+                Next
+            End If
 
             If V_Restriccion <> 0 Then
                 GvRSCoreos.DataSource = R_DtsCorreos
