@@ -466,8 +466,10 @@ Partial Class NegociacionesVisitas
                 End If
             End If
         Catch ex As Exception
-            ' The user sees no message on failure. The exception is only mailed with the credit
-            ' and user.
+            ' The user is told the save failed. The exception is mailed with the credit and
+            ' user.
+            LblMsj.Text = "Ocurrió Un Error Al Guardar, Verifique La Información Guardada"
+            MpuMensajes.Show()
             SendMail("BtnGuardar", ex, DirectCast(Session("Credito"), Credito).PR_MC_CREDITO, "", DirectCast(Session("Usuario"), USUARIO).CAT_LO_USUARIO)
         End Try
     End Sub
