@@ -85,7 +85,7 @@ Partial Public Class NegociacionesVisitas
             End If
             Response.Redirect("MasterPage.aspx", False)
         Catch ex As Exception
-            Response.Redirect("MasterPage.aspx", False)
+            Throw
         End Try
     End Sub
 
