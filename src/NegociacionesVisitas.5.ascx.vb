@@ -75,7 +75,7 @@ Partial Public Class NegociacionesVisitas
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DILQ" Then
                 L_Comentario = " " + Funciones.NVL_VB(TxtAgenciaDI.Text) _
                     + " " + Funciones.NVL_VB(TxtFechaDI.Text) + " " + Funciones.NVL_VB(TxtMontoDI.Text) _
-                    + " " + Funciones.NVL_VB(TxtMedioDI.Text) + V_Comentario
+                    + " " + Funciones.NVL_VB(TxtMedioDI.Text) + " " + V_Comentario
 
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTAM" Then
                 ' SelectedItem.ToString gives the item's display text, not its code. GTAM and GTBZ
