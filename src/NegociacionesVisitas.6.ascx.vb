@@ -249,10 +249,10 @@ Partial Class NegociacionesVisitas
             Dim Num_Renglones As Int32
             Tipo_pago_hist = GvCalendario.Rows.Count
             Renglon = 0 : Actualizador_Pagocompleto = 0
-            ' Here the note is built before MontoNegociado is replaced at the next line, so the
-            ' note carries the amount from the form while the saves carry LblSaldoReal.
-            Observaciones_Generales = " " & Etiqueta & " P " & MontoNegociado & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes "
             Num_Renglones = GvCalendario.Rows.Count - 1 : MontoNegociado = LblSaldoReal.Text
+            ' Here the note is built after MontoNegociado is replaced at the previous line, so the
+            ' note and the saves both carry LblSaldoReal.
+            Observaciones_Generales = " " & Etiqueta & " P " & MontoNegociado & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes "
             Dim row As GridViewRow
             For Each row In GvCalendario.Rows
                 If row.RowIndex = Num_Renglones Then
@@ -290,11 +290,11 @@ Partial Class NegociacionesVisitas
                 ' "1".
                 Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtMontoPagosU.Text, TxtFechaPagoU.Text, user.CAT_LO_USUARIO, "Negociacion", "1", "Telefonica", LblPR_CA_AGENCIA.Text, "PR", "NEGOCIACIÓN", NumLinea, "", Observaciones_Generales, "", Telefono, "0", LblPR_MC_CODIGO.Text, "1", "", LblEtiquetaNego.Text, "", "MONTHLY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), MontoNegociado, "", Correo, V_orden, pCall_id, phoneNumber, "1")
             Else
-                dt.Rows.Add(TxtPagoInicialU.Text, TxtFechaPagoInicialU.Text)
-                dt.Rows.Add(TxtMontoPagosU.Text, TxtFechaPagoU.Text)
+                dt.Rows.Add(TxtFechaPagoInicialU.Text, TxtPagoInicialU.Text)
+                dt.Rows.Add(TxtFechaPagoU.Text, TxtMontoPagosU.Text)
                 Observaciones_Generales = Etiqueta & " S " & MontoNegociado & " PI " & TxtPagoInicialU.Text & " " & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
                 Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtPagoInicialU.Text, TxtFechaPagoInicialU.Text, user.CAT_LO_USUARIO, "Negociacion", "1", "Telefonica", LblPR_CA_AGENCIA.Text, "PR", "NEGOCIACIÓN", NumLinea, "", Observaciones_Generales, "", Telefono, "0", LblPR_MC_CODIGO.Text, "0", "", LblEtiquetaNego.Text, "", "MONTHLY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), MontoNegociado, "", Correo, V_orden, pCall_id, phoneNumber, "2")
-                Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtMontoPagosU.Text, TxtFechaPagoU.Text, user.CAT_LO_USUARIO, "Negociacion", "1", "Telefonica", LblPR_CA_AGENCIA.Text, "PR", "NEGOCIACIÓN", NumLinea, "", Observaciones_Generales, "", Telefono, "0", LblPR_MC_CODIGO.Text, "1", "", LblEtiquetaNego.Text, "", "MONTHLY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), MontoNegociado, "", Correo, V_orden, pCall_id, phoneNumber, "2")
+                Class_Negociaciones.GuardarNego(LblPR_MC_CREDITO.Text, LblPR_MC_PRODUCTO.Text, TxtMontoPagosU.Text, TxtFechaPagoU.Text, user.CAT_LO_USUARIO, "Negociacion", "2", "Telefonica", LblPR_CA_AGENCIA.Text, "PR", "NEGOCIACIÓN", NumLinea, "", Observaciones_Generales, "", Telefono, "0", LblPR_MC_CODIGO.Text, "1", "", LblEtiquetaNego.Text, "", "MONTHLY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), MontoNegociado, "", Correo, V_orden, pCall_id, phoneNumber, "2")
             End If
         ElseIf DdlTiposNegociaciones.SelectedItem.ToString = "Plan De Pagos Sin Quita De Capital" Then
             Tipo_pagos = "PAYMENT PLAN"
