@@ -77,7 +77,7 @@ Partial Public Class NegociacionesVisitas
                 ' This mismatch does not jump to Salir. The message is kept and the step below
                 ' still runs. Because W_Resultado is no longer "OK", the date checks further down
                 ' are skipped.
-                If Val(TxtMontoPagosU.Text) + Val(TxtPagoInicialU.Text) <> LblMinSaldoNego0.Text Then
+                If Math.Round(Val(TxtMontoPagosU.Text) + Val(TxtPagoInicialU.Text), 2) <> LblMinSaldoNego0.Text Then
                     W_Resultado = "La suma De Los Pagos No Coincide Con El Saldo Negociado " & LblMinSaldoNego0.Text & " (2)"
                 End If
                 If TxtMontoPagosU.Text = "0" Then
@@ -353,7 +353,7 @@ Partial Public Class NegociacionesVisitas
                 GoTo Salir
             End If
             If W_Resultado = "OK" Then
-                If TxtFechaInicial90.Text = TxtInicial90.Text Then
+                If TxtFechaInicial90.Text = TxtFecha190.Text Then
                     W_Resultado = "La Fecha Del Pago Inicial Igual A La Fecha De Primer Pago (3)=(4)"
                     GoTo Salir
                 End If
@@ -631,7 +631,7 @@ Partial Public Class NegociacionesVisitas
                 GoTo Salir
             End If
             If W_Resultado = "OK" Then
-                If TxtFechaInicial90.Text = TxtInicial90.Text Then
+                If TxtFechaInicial90.Text = TxtFecha190.Text Then
                     W_Resultado = "La Fecha Del Pago Inicial Igual A La Fecha De Primer Pago (3)=(4)"
                     GoTo Salir
                 End If
