@@ -160,7 +160,8 @@ Partial Public Class NegociacionesVisitas
 
         Catch ex As Exception
             ' Any failure, such as no credit in session, falls back to the negotiation panel
-            ' without a report. Items added before the failure stay in the list.
+            ' and is reported by mail. Items added before the failure stay in the list.
+            SendMail("Llenar", ex, "", "", "")
             PnlNeGociacion.Visible = True
             PnlNegoVigente.Visible = False
         End Try
@@ -206,7 +207,7 @@ Partial Public Class NegociacionesVisitas
     ''' row, its address data.
     ''' </summary>
     Protected Sub LlenarVisita()
-        ' Errors are swallowed, so every field after a failing one keeps its previous value.
+        ' Errors are reported by mail, and every field after a failing one keeps its previous value.
         Try
             Dim MiCredito As Credito = CType(Session("Credito"), Credito)
             If MiCredito.PR_MC_CREDITO <> "" Then
@@ -243,6 +244,7 @@ Partial Public Class NegociacionesVisitas
                 End If
             End If
         Catch ex As Exception
+            SendMail("LlenarVisita", ex, "", "", "")
         End Try
     End Sub
 End Class
