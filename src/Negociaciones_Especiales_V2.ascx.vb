@@ -66,7 +66,7 @@ Partial Public Class NegociacionesEpecialesV2
                         V_comentario_retorno = "Se dictamina como Ilocalizable la cuenta al recibir documento oficial expedido por (Nombre de la dependencia) el estatus es " + DdlMotivoIl.SelectedValue
                     End If
                 Case "DILQ"
-                    V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + " " + Funciones.NVL_VB(TxtAgenciaDI.Text) + " " + Funciones.NVL_VB(TxtFechaDI.Text) + " " + Funciones.NVL_VB(TxtMontoDI.Text) + " " + Funciones.NVL_VB(TxtMedioDI.Text) + V_Comentario
+                    V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + " " + Funciones.NVL_VB(TxtAgenciaDI.Text) + " " + Funciones.NVL_VB(TxtFechaDI.Text) + " " + Funciones.NVL_VB(TxtMontoDI.Text) + " " + Funciones.NVL_VB(TxtMedioDI.Text) + " " + V_Comentario
                 Case "GTAM"
                     ' SelectedItem.ToString gives the item's display text, not its code. The
                     ' agent's comment is not included for this code.
@@ -304,9 +304,9 @@ Partial Public Class NegociacionesEpecialesV2
                 Case "INHU"
 
                     If DdlEscenario.Text = "Escenario 1" Then
-                        V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + "Cliente Colgo"
+                        V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + " Cliente Colgo"
                     ElseIf DdlEscenario.Text = "Escenario 2" Then
-                        V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + "Cliente no proporciona causa de no pago y no acepta negociar por el momento"
+                        V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + " Cliente no proporciona causa de no pago y no acepta negociar por el momento"
                     End If
 
                 ' Any code not listed keeps the agent's comment unchanged, so a new result code
