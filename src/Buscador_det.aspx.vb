@@ -107,6 +107,7 @@ Partial Class NegociacionesEpecialesV2
                             ' "Seleccione" is inserted last at index 0 so it is the first entry.
                             ' The change handler treats that value as no choice.
                             Me.DdlTiposNegociaciones.Items.Insert(0, New ListItem("Seleccione", "Seleccione"))
+                            Class_MasterPage.ValoresUnicos(DdlTiposNegociaciones)
                             Me.TxtPr_Mc_SubProd.Text = VL_Credito.PR_MC_SUBPROD
                             Me.TxtPR_CA_DIASWO.Text = VL_Credito.PR_CA_DIASWO
                             Me.TxtPR_CA_ONUSOFFUS.Text = VL_Credito.PR_CA_ONUSOFFUS

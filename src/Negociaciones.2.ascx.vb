@@ -132,6 +132,7 @@ Partial Public Class Negociaciones
                                 ' Inserted last at index 0, so the prompt is always the first item
                                 ' whatever options were added.
                                 Me.DdlTiposNegociaciones.Items.Insert(0, New ListItem("Seleccione", "Seleccione"))
+                                Class_MasterPage.ValoresUnicos(DdlTiposNegociaciones)
                                 TxtPr_Mc_SubProd.Text = Cliente.PR_MC_SUBPROD
                                 TxtPR_CA_DIASWO.Text = Cliente.PR_CA_DIASWO
                                 TxtPR_CA_ONUSOFFUS.Text = Cliente.PR_CA_ONUSOFFUS

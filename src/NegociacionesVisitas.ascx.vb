@@ -110,6 +110,7 @@ Partial Public Class NegociacionesVisitas
                             ' Inserted last so the placeholder sits at index 0 and is selected by
                             ' default.
                             DdlTiposNegociaciones.Items.Insert(0, New ListItem("Seleccione", "Seleccione"))
+                            Class_MasterPage.ValoresUnicos(DdlTiposNegociaciones)
 
                             TxtPr_Mc_SubProd.Text = miCred.PR_MC_SUBPROD
                             TxtPR_CA_DIASWO.Text = miCred.PR_CA_DIASWO

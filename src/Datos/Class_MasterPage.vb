@@ -18,6 +18,17 @@ Public Module Class_MasterPage
         lista.Items(0).Selected = True
     End Sub
 
+    ' Gives each item of the list a value of its own: an item whose value an earlier item already
+    ' holds gets leading zeros, which keep its number. A postback selects the first item with the
+    ' posted value, so two plans with the same rate would otherwise come back as the first one.
+    Public Sub ValoresUnicos(ByVal lista As DropDownList)
+        For Each Elemento As ListItem In lista.Items
+            Do While lista.Items.FindByValue(Elemento.Value) IsNot Elemento
+                Elemento.Value = "0" & Elemento.Value
+            Loop
+        Next
+    End Sub
+
     ' Only an "Oficina" phone takes an extension (ValidaTelefono): the extension box of the type
     ' list's row (TxtHist_Te_Extension1-5) is enabled for it, and disabled and emptied otherwise.
     Public Sub HabilitarExtension(ByVal DdlTipo As DropDownList)
