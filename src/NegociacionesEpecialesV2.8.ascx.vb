@@ -128,8 +128,8 @@ Partial Public Class NegociacionesEpecialesV2
         Else
             Dim ContadorVariable As Integer = 0
             Dim Bandera As Integer = 0
-            ' Starts at 2 so that, with no e-mail rows, only the phone rows decide.
-            Dim ContadorVariableCorreos As Integer = 2
+            ' Starts at 0 so that, with no e-mail rows, only the phone rows decide.
+            Dim ContadorVariableCorreos As Integer = 0
             Dim BanderaCorreo As Integer = 0
             For Each Fila As GridViewRow In GvRSTelefonos.Rows
                 Dim Cbx As CheckBox = CType(Fila.FindControl("CbxRS"), CheckBox)
