@@ -26,6 +26,7 @@ Partial Class NegociacionesEpecialesV2
             PnlNeGociacion.Visible = False
             PnlNegoVigente.Visible = False
         Else
+            If VL_Credito Is Nothing Then Exit Sub
             If VL_Credito.PR_MC_ESTATUS = "Retirada" Then
                 PnlNeGociacion.Visible = False
                 PnlNegoVigente.Visible = False
