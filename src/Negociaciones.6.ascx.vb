@@ -295,9 +295,9 @@ Partial Class Negociaciones
                 comentario = " GD Disminucion en su negocio " & TxtFechaNS.Text & " " & V_Comentario
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "INHU" Then
                 If DdlEscenario.Text = "Escenario 1" Then
-                    comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & "Cliente Colgo"
+                    comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " Cliente Colgo"
                 ElseIf DdlEscenario.Text = "Escenario 2" Then
-                    comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & "Cliente no proporciona causa de no pago y no acepta negociar por el momento"
+                    comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " Cliente no proporciona causa de no pago y no acepta negociar por el momento"
                 End If
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTSC" Then    'Cliente No Proporciona Causa de No Pago y acepta negociación 
                 comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " Cliente No Proporciona Causa de No Pago y acepta negociación  " & V_Comentario
