@@ -277,7 +277,7 @@ Partial Public Class NegociacionesEpecialesV2
                 Case "GTDS"
                     V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + " " + "Disminución de sueldo  " + V_Comentario
                 Case "GDDS"
-                    V_comentario_retorno = " GT Disminución de sueldo " + TxtFechaNS.Text + " " + V_Comentario
+                    V_comentario_retorno = " GD Disminución de sueldo " + TxtFechaNS.Text + " " + V_Comentario
 
                 Case "INAT"
                     V_comentario_retorno = Funciones.ReparaTelefono(TxtHist_Ge_Telefono.Text) + " " + "IN Gastos con Terceros  " + V_Comentario
