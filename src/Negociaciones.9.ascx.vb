@@ -62,8 +62,8 @@ Partial Class Negociaciones
                     Else
                         ' The two amounts must add up to the discounted balance shown in
                         ' LblMinSaldoNego0. The label text is converted to a number for the
-                        ' comparison.
-                        If Val(TxtMontoPagosU.Text) + Val(TxtPagoInicialU.Text) <> LblMinSaldoNego0.Text Then
+                        ' comparison, and the sum is rounded to 2 decimals first.
+                        If Math.Round(Val(TxtMontoPagosU.Text) + Val(TxtPagoInicialU.Text), 2) <> LblMinSaldoNego0.Text Then
                             V_Mensaje = "La suma De Los Pagos No Coincide Con El Saldo Negociado " & LblMinSaldoNego0.Text & " (2)"
                         End If
                         ' This runs whether or not the sum check above failed. It rewrites the
