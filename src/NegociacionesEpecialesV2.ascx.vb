@@ -42,17 +42,17 @@ Partial Public Class NegociacionesEpecialesV2
                     ' "4,Último Contacto" plus today's date.
                     IBInHouseC.ToolTip = String.Concat((Val(IBInHouseC.ToolTip.ToString.Split(",")(0)) + 1), ",Último Contacto ", Now.ToShortDateString)
                     ' The valid count was already raised on the line above, so this adds one more.
-                    ' With 4 valid and 4 invalid the Like icon shows, so a tie favours the button
-                    ' just clicked. When the test fails, the icons keep their earlier state.
+                    ' With 4 valid and 4 invalid the Like icon shows, so a tie shows Like. When the
+                    ' test fails, the icons keep their earlier state.
                     If Val(IBInHouseK.ToolTip.ToString.Split(",")(0)) < (Val(IBInHouseC.ToolTip.ToString.Split(",")(0)) + 1) Then
                         [Like].Visible = True
                         NoLike.Visible = False
                     End If
                 Else
                     IBInHouseK.ToolTip = String.Concat((Val(IBInHouseK.ToolTip.ToString.Split(",")(0)) + 1), ",Último Calificación ", Now.ToShortDateString)
-                    ' This mirrors the rule above. Raising invalid to 4 with 4 valid gives 5 > 4,
-                    ' so NoLike shows.
-                    If (Val(IBInHouseK.ToolTip.ToString.Split(",")(0)) + 1) > Val(IBInHouseC.ToolTip.ToString.Split(",")(0)) Then
+                    ' NoLike shows only when invalid ratings outnumber valid ones, as when the grid
+                    ' is filled: raising invalid to 4 with 4 valid keeps the icons as they are.
+                    If Val(IBInHouseK.ToolTip.ToString.Split(",")(0)) > Val(IBInHouseC.ToolTip.ToString.Split(",")(0)) Then
                         [Like].Visible = False
                         NoLike.Visible = True
                     End If
