@@ -580,9 +580,9 @@ Partial Public Class Negociaciones
                     dr.Item(0) = ds.Tables("ELEMENTOS").Rows(0).Item("Fecha")
                     ' The last payment absorbs whatever is left so the rows add up to the balance.
                     ' For example, a balance of 10000 with an initial 2000, a monthly 1500 and N =
-                    ' 6 gives 2000, then five payments of 1500, then 500. Val turns non-numeric
-                    ' text into 0.
-                    mismo = CDbl(Funciones.No_money(SaldoNS)) - ((Val(TxtMontoMenPay.Text) * (Val(DdlCat_Ne_Num_Pagos.SelectedValue) - 1)) + Val(TxtInicialPay.Text))
+                    ' 6 gives 2000, then five payments of 1500, then 500. The amounts are read in
+                    ' full, as in the rows above, so "1,500" counts as 1500.
+                    mismo = CDbl(Funciones.No_money(SaldoNS)) - ((CDbl(TxtMontoMenPay.Text) * (Val(DdlCat_Ne_Num_Pagos.SelectedValue) - 1)) + CDbl(TxtInicialPay.Text))
                     dr.Item(1) = mismo
                     ultimonp = ultimonp + mismo
                     ' A result under 500, including a negative one when the typed payments already

@@ -274,7 +274,7 @@ Partial Public Class NegociacionesVisitas
                 CatDs = Class_Negociaciones.LlenarElementosNego(TxtFechaInicialPay.Text, TxtFechaMenPay.Text, I, 1)
                 Renglon(0) = CatDs.Tables("ELEMENTOS").Rows(0).Item("Fecha")
                 Dim FinalMonto As Decimal
-                FinalMonto = CDbl(Funciones.No_money(Saldo)) - ((Val(TxtMontoMenPay.Text) * (Val(DdlCat_Ne_Num_Pagos.SelectedValue) - 1)) + Val(TxtInicialPay.Text))
+                FinalMonto = CDbl(Funciones.No_money(Saldo)) - ((CDbl(TxtMontoMenPay.Text) * (Val(DdlCat_Ne_Num_Pagos.SelectedValue) - 1)) + CDbl(TxtInicialPay.Text))
                 Renglon(1) = FinalMonto
                 Total = Total + FinalMonto
                 If Val(FinalMonto) < 500 Then
