@@ -147,9 +147,9 @@ Partial Public Class Negociaciones
         LblPR_CD_DOM_VALIDO.Visible = False
         DdlPR_CD_DOM_VALIDO.Visible = False
         TxtHist_Ge_Telefono.ReadOnly = True
-        ' This shows the address validity controls again after they are hidden above. The
-        ' placeholder branches below leave them visible, and the later branches decide by
-        ' DdlEnviarDdv.
+        ' This shows the address validity controls again after they are hidden above. The DDV
+        ' placeholder branch below leaves them visible, the direction placeholder hides them, and
+        ' the later branches decide by DdlEnviarDdv.
         ValidaDatos(1)
         ' A DDV choice is required before the contact direction. Without it the direction goes
         ' back to its placeholder and all capture controls are hidden.
@@ -188,6 +188,7 @@ Partial Public Class Negociaciones
             ImgVerRS.Visible = False
             LblHist_Ge_Telefono.Visible = False
             TxtHist_Ge_Telefono.Visible = False
+            ValidaDatos(0)
         ElseIf RblHist_Ge_Inoutbound.SelectedIndex = 1 Then
             If DdlEnviarDdv.SelectedValue = "No" Then
                 ValidaDatos(0)
