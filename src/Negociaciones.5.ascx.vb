@@ -115,7 +115,7 @@ Partial Public Class Negociaciones
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFA" And TxtNombre.Text = "" Then
                 Return "Capture El Nombre Del Interlocutor"
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFA" And DdlParentesco.SelectedValue = "Seleccione" Then
-                Return "Capture El Nombre Del Interlocutor"
+                Return "Seleccione El Parentesco"
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFA" And TxtFechaD.Text = "" Then
                 Return "Seleccione La Fecha De Defunción"
             ElseIf DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFR" And DdlFolioDI.SelectedValue = "Seleccione" Then

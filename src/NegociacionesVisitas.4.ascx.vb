@@ -111,7 +111,7 @@ Partial Public Class NegociacionesVisitas
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFA" And Me.TxtNombre.Text = "" Then
                 CadenaErrores = "Capture El Nombre Del Interlocutor"
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFA" And Me.DdlParentesco.SelectedValue = "Seleccione" Then
-                CadenaErrores = "Capture El Nombre Del Interlocutor"
+                CadenaErrores = "Seleccione El Parentesco"
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFA" And Me.TxtFechaD.Text = "" Then
                 CadenaErrores = "Seleccione La Fecha De Defunción"
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "DIFR" And Me.DdlFolioDI.SelectedValue = "Seleccione" Then
