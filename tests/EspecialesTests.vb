@@ -302,6 +302,21 @@ Public Class EspecialesTests
     End Sub
 
     <Fact>
+    Public Sub Restringir_sin_telefonos_ofrece_los_correos()
+        Bd.Valor("UPDATE telefonos SET credito = 'X' || credito WHERE credito = '4000000001'")
+        Try
+            Dim N As Navegador = Abrir("4000000001")
+            Cambiar(N, "DdlTiposNegociaciones", "PP")
+            Cambiar(N, "RblHist_Ge_Inoutbound", "GT")
+            Cambiar(N, "DdlRS", Opcion(N, "DdlRS", "GTRS"))
+            Assert.Equal("Restricción De Telefonos", Texto(N, "LblTituloTelefonos"))
+            Assert.True(Hay(N, "GvRSCoreos_ctl02_CbxRS"))
+        Finally
+            Bd.Valor("UPDATE telefonos SET credito = substr(credito, 2) WHERE credito = 'X4000000001'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Telefonos_correos_y_restricciones_de_la_llamada_se_guardan()
         Dim N As Navegador = Abrir("4000000009")
         Cambiar(N, "DdlTiposNegociaciones", "PP")

@@ -74,7 +74,12 @@ Public Class InicioTests
 
     <Fact>
     Public Sub Sesiones_sin_permiso_lleva_a_sesion_expirada()
+        Navegador.Entrar("admin1")
         Dim N As Navegador = Navegador.Entrar("agente1")
+        N.Seguir = False
+        N.Abrir("AdminSesion.aspx")
+        Assert.DoesNotContain("admin1", N.Html)
+        N.Seguir = True
         N.Abrir("AdminSesion.aspx")
         Assert.EndsWith("/ExpiroSesion.aspx", N.Url)
     End Sub
@@ -82,14 +87,26 @@ Public Class InicioTests
     <Fact>
     Public Sub Un_error_de_la_pagina_deja_su_correo_en_la_carpeta_de_Web_config()
         Dim Carpeta As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "src", "Correo")
-        Dim Antes As Integer = If(IO.Directory.Exists(Carpeta), IO.Directory.GetFiles(Carpeta, "*.eml").Length, 0)
+        IO.Directory.CreateDirectory(Carpeta)
+        Dim Antes As Integer = IO.Directory.GetFiles(Carpeta, "*.eml").Length
+        ' An expired session is sent back without an error mail.
         Dim N As New Navegador
         N.Abrir("AdminSesion.aspx")
+        Assert.Equal(Antes, IO.Directory.GetFiles(Carpeta, "*.eml").Length)
+        ' The last visit of the credit holds a colour by its name, not in hex.
+        Bd.Valor("INSERT INTO visitas (credito, colorf) VALUES ('1000000001', 'Azul')")
+        Try
+            N = Navegador.ConCredito("agente1", "1000000001")
+            N.Cambiar("DdlControl", "NegociacionesVisitas.ascx")
+            N.Cambiar(Text.RegularExpressions.Regex.Match(N.Html, "name=""([^""]*)BtnModalMsj""").Groups(1).Value & "DdlTiposNegociaciones", "PP")
+        Finally
+            Bd.Valor("DELETE FROM visitas WHERE credito = '1000000001'")
+        End Try
         Dim Correos As String() = IO.Directory.GetFiles(Carpeta, "*.eml")
         Assert.Equal(Antes + 1, Correos.Length)
         Dim Correo As String = IO.File.ReadAllText(Correos.OrderBy(Function(f) IO.File.GetLastWriteTimeUtc(f)).Last)
-        Assert.Contains("Subject: Error en AdminSesion.aspx - Page_PreInit", Correo)
-        Assert.Contains("System.NullReferenceException", Correo)
+        Assert.Contains("Subject: Error en Negociaciones.aspx - LlenarVisita", Correo)
+        Assert.Contains("#Azul", Correo)
     End Sub
 
     <Fact>

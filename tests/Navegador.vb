@@ -10,6 +10,8 @@ Public Class Navegador
     Public ReadOnly Cookies As New CookieContainer
     Public Html As String = ""
     Public Url As String = ""
+    ' False leaves a redirect unfollowed, so that Html is the body of the redirect itself.
+    Public Seguir As Boolean = True
 
     Public Function Abrir(ByVal Pagina As String) As String
         Return Pedir(Pagina, Nothing, Nothing)
@@ -40,7 +42,7 @@ Public Class Navegador
     Public Function Pedir(ByVal Pagina As String, ByVal Cuerpo As String, ByVal Tipo As String) As String
         Dim Req As HttpWebRequest = WebRequest.Create(New Uri(New Uri(Sitio), Pagina))
         Req.CookieContainer = Cookies
-        Req.AllowAutoRedirect = True
+        Req.AllowAutoRedirect = Seguir
         If Cuerpo IsNot Nothing Then
             Req.Method = "POST"
             Req.ContentType = Tipo

@@ -146,6 +146,20 @@ Public Class NegociacionesTests
     End Sub
 
     <Fact>
+    Public Sub Planes_con_la_misma_tarifa_se_eligen_cada_uno()
+        Bd.Valor("UPDATE creditos SET pr_ca_tasaououpaypla = '20303030' WHERE pr_mc_credito = '1000000001'")
+        Try
+            Dim P As New Pantalla("1000000001")
+            Assert.Equal({"Seleccione", "60", "0", "20", "000", "30", "030", "0030", "00", "PP"}, P.Opciones("DdlTiposNegociaciones"))
+            P.Cambiar("DdlTiposNegociaciones", "0030")
+            Assert.Equal("59 Pagos + Pago Inicial", P.T("LblNumPagos0"))
+            Assert.Equal("28", P.T("LblDescuentoMaximo0"))
+        Finally
+            Bd.Valor("UPDATE creditos SET pr_ca_tasaououpaypla = '20304050' WHERE pr_mc_credito = '1000000001'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Cargar_un_credito_retirado_o_fuera_de_turno_no_muestra_paneles()
         Dim P As New Pantalla("2000000010")
         Assert.False(P.Hay("PnlNeGociacion"))
@@ -518,6 +532,21 @@ Public Class NegociacionesTests
         P.Enviar("BtnCancelarTelefonos", "Cancelar")
         Assert.False(P.Hay("PnlModalTelefonos"))
         Assert.Equal("Seleccione", P.T("DdlInformacion_Adicional"))
+    End Sub
+
+    <Fact>
+    Public Sub Restringir_sin_telefonos_ofrece_los_correos()
+        Bd.Valor("UPDATE telefonos SET credito = 'X' || credito WHERE credito = '1000000001'")
+        Try
+            Dim P As New Pantalla("1000000001")
+            P.Cambiar("DdlTiposNegociaciones", "PP")
+            P.Direccion("GT")
+            P.Cambiar("DdlRS", P.Opcion("DdlRS", "GTRS"))
+            Assert.Equal("Restricción De Telefonos", P.T("LblTituloTelefonos"))
+            Assert.True(P.Hay("GvRSCoreos_ctl02_CbxRS"))
+        Finally
+            Bd.Valor("UPDATE telefonos SET credito = substr(credito, 2) WHERE credito = 'X1000000001'")
+        End Try
     End Sub
 
     <Fact>
