@@ -1,8 +1,0 @@
-Option Strict On
-Option Explicit On
-
-
-Partial Public Class NegociacionesEpecialesV2
-    Inherits System.Web.UI.UserControl
-
-End Class

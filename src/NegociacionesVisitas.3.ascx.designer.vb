@@ -1,4 +1,0 @@
-Partial Public Class NegociacionesVisitas
-    Inherits Global.System.Web.UI.UserControl
-
-End Class
