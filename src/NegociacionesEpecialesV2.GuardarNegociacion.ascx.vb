@@ -170,7 +170,7 @@ Partial Class NegociacionesEpecialesV2
                 ' the first four characters plus characters 6-7 give ddMMyy. A date shorter than
                 ' eight characters throws ArgumentOutOfRangeException. With no initial payment,
                 ' the single amount and date appear twice in the note.
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
 
 
                 ' With no initial payment, the settlement is one instalment: sequence "1", last
@@ -185,7 +185,7 @@ Partial Class NegociacionesEpecialesV2
 
                 Rs.Rows.Add(TxtFechaPagoU.Text, TxtMontoPagosU.Text)
             Else
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtPagoInicialU.Text & " " & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtPagoInicialU.Text & " " & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
                 ' The initial payment is saved as sequence 1 of 2 with last flag "0". Its note is
                 ' the negotiation type, the amount formatted by to_money and the agent's comment,
                 ' rather than the coded note the second payment gets.
@@ -218,14 +218,14 @@ Partial Class NegociacionesEpecialesV2
                 V_Secuencia = "2"
                 ' Substring(0, 2) takes the day of the month from the first payment date; the
                 ' field must hold at least two characters.
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 1 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 1 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
 
 
                 Rs.Rows.Add(TxtFechaInicial90.Text, TxtInicial90.Text)
                 Rs.Rows.Add(TxtFecha190.Text, TxtPago190.Text)
 
             ElseIf TxtPago390.Text = "" And TxtFecha390.Text = "" Then
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 2 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 2 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
 
                 V_Secuencia = "3"
 
@@ -235,7 +235,7 @@ Partial Class NegociacionesEpecialesV2
                 Rs.Rows.Add(TxtFecha290.Text, TxtPago290.Text)
 
             Else
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 3 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 3 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
 
                 V_Secuencia = "4"
 
@@ -308,14 +308,14 @@ Partial Class NegociacionesEpecialesV2
             V_Negociacion = "MULTIPAYMENT"
 
             If TxtPago390.Text = "" And TxtFecha390.Text = "" And TxtPago290.Text = "" And TxtFecha290.Text = "" Then
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 1 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 1 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
 
                 V_Secuencia = "2"
 
                 Rs.Rows.Add(TxtFechaInicial90.Text, TxtInicial90.Text)
                 Rs.Rows.Add(TxtFecha190.Text, TxtPago190.Text)
             ElseIf TxtPago390.Text = "" And TxtFecha390.Text = "" Then
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 2 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 2 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
 
                 V_Secuencia = "3"
 
@@ -324,7 +324,7 @@ Partial Class NegociacionesEpecialesV2
                 Rs.Rows.Add(TxtFecha290.Text, TxtPago290.Text)
 
             Else
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 3 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " M" & " " & V_MontoNego & " PI " & TxtInicial90.Text & " " & TxtFechaInicial90.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicial90.Text.Replace("/", "").Substring(6, 2) & " 3 meses " & TxtPago190.Text & " los dias " & TxtFecha190.Text.Substring(0, 2) & " de cada mes"
 
                 V_Secuencia = "4"
 
@@ -404,7 +404,7 @@ Partial Class NegociacionesEpecialesV2
 
 
             ' Only the 12-month note appends the agent's free-text comment.
-            V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " " & TxtHist_Ge_Comentario.Text
+            V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " " & TxtHist_Ge_Comentario.Text
 
             For Each fila As GridViewRow In GvCalendario.Rows
 
@@ -439,7 +439,7 @@ Partial Class NegociacionesEpecialesV2
             ' The note is built before V_MontoNego is replaced by LblSaldoReal, so it carries the
             ' amount picked through RblTipo, while every saved row carries LblSaldoReal.
             ' V_Negociacion and V_Secuencia keep their empty start values in this branch.
-            V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " "
+            V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " "
 
             Dim V_Limite As Integer = GvCalendario.Rows.Count - 1
 
@@ -479,7 +479,7 @@ Partial Class NegociacionesEpecialesV2
             V_MontoNego = LblSaldoReal.Text
 
 
-            V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " "
+            V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " "
 
             For Each fila As GridViewRow In GvCalendario.Rows
 
@@ -505,7 +505,7 @@ Partial Class NegociacionesEpecialesV2
 
             'guardar negociaciones
             If TxtPagoInicialU.Text = "" Then
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
 
                 V_Secuencia = "1"
 
@@ -517,7 +517,7 @@ Partial Class NegociacionesEpecialesV2
                 LblPR_MC_CODIGO.Text, "1", "", LblEtiquetaNego.Text & TxtDescuentoCapturado.Text, "", "DAILY", TxtPR_CF_COMPRASDISP.Text.Replace("$", "").Replace(",", ""), V_MontoNego, "", Correo, V_orden, _v_call_id, _vphone, "1")
 
             Else
-                V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtPagoInicialU.Text & " " & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
+                V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " S" & " " & V_MontoNego & " PI " & TxtPagoInicialU.Text & " " & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoInicialU.Text.Replace("/", "").Substring(6, 2) & " " & TxtMontoPagosU.Text & " " & TxtFechaPagoU.Text.Replace("/", "").Substring(0, 4) & TxtFechaPagoU.Text.Replace("/", "").Substring(6, 2)
 
                 V_Secuencia = "2"
 
@@ -550,7 +550,7 @@ Partial Class NegociacionesEpecialesV2
             V_MontoNego = LblSaldoReal.Text
 
 
-            V_Comentario = ReparaTelefono(CType(TxtHist_Ge_Telefono.Text, Object)) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " "
+            V_Comentario = ReparaTelefono(TxtHist_Ge_Telefono.Text) & " " & _V_in_out & " P" & " " & V_MontoNego & " PI " & TxtInicialPay.Text & " " & TxtFechaInicialPay.Text.Replace("/", "").Substring(0, 4) & TxtFechaInicialPay.Text.Replace("/", "").Substring(6, 2) & " " & DdlCat_Ne_Num_Pagos.SelectedValue & " meses " & TxtMontoMenPay.Text & " los dias " & TxtFechaMenPay.Text.Substring(0, 2) & " de cada mes" & " "
 
 
             For Each fila As GridViewRow In GvCalendario.Rows

@@ -220,7 +220,7 @@ Partial Public Class NegociacionesVisitas
                 DdlHist_Vi_Visitador.DataSource = LlenarElementosVisitas(CType(Session("Credito"), Credito).PR_MC_CREDITO, "2")
                 DdlHist_Vi_Visitador.DataBind()
                 LlenarElementosMaster(DdlResultado_Gestion, "'GD'", MiCredito.PR_MC_PRODUCTO, CType(Session("USUARIO"), USUARIO).CAT_LO_PERFIL, "2,3", "4,3", "5")
-                Dim datos As DataSet = CType(LlenarElementosVisitas(CType(Session("Credito"), Credito).PR_MC_CREDITO, "4"), DataSet)
+                Dim datos As DataSet = LlenarElementosVisitas(CType(Session("Credito"), Credito).PR_MC_CREDITO, "4")
                 Dim vista As DataView = datos.Tables(0).DefaultView
                 ' Only the first row is used. With no rows the address fields keep their current
                 ' values.
