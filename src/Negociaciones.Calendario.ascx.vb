@@ -96,8 +96,6 @@ Partial Public Class Negociaciones
 
     Sub LlenarHist()
 
-        Dim Credito As Credito = CType(Session("Credito"), Credito)
-        Dim USUARIO As USUARIO = CType(Session("USUARIO"), USUARIO)
         LlenarTelefonos(LblPR_MC_CREDITO.Text)
 
     End Sub
@@ -111,7 +109,6 @@ Partial Public Class Negociaciones
 
         Try
             Dim credito As Credito = CType(Session("Credito"), Credito)
-            Dim A As Double = 0
             Dim mensaje As String
             Dim Resultado As String
             If DdlTiposNegociaciones.SelectedItem.ToString = "Pago Unico" Then
@@ -497,13 +494,13 @@ Partial Public Class Negociaciones
                     dr.Item(0) = ds.Tables("ELEMENTOS").Rows(0).Item("Fecha")
                     If i = 3 Then
                         dr.Item(1) = saldo
-                        ultimonp = ultimonp + CType(saldo, Double)
+                        ultimonp = ultimonp + saldo
                     ElseIf i = 4 Or i = 5 Or i = 6 Or i = 7 Or i = 8 Then
                         dr.Item(1) = mensual
-                        ultimonp = ultimonp + CType(mensual, Double)
+                        ultimonp = ultimonp + mensual
                     Else
                         dr.Item(1) = ultimo
-                        ultimonp = ultimonp + CType(ultimo, Double)
+                        ultimonp = ultimonp + ultimo
                     End If
 
                     dt.Rows.Add(dr)

@@ -66,8 +66,6 @@ Partial Public Class NegociacionesEpecialesV2
     End Sub
 
     Public Sub LlenarHist()
-        Dim Credito = CType(Session("Credito"), Credito)
-        Dim UsuarioSesion = CType(Session("USUARIO"), USUARIO)
         LlenarTelefonos(LblPR_MC_CREDITO.Text)
     End Sub
 

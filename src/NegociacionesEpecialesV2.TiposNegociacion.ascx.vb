@@ -125,10 +125,6 @@ Partial Class NegociacionesEpecialesV2
                             End If
 
 
-                            Dim VL_DatoCredito As Credito
-                            VL_DatoCredito = Session.Item("Credito")
-
-
                             Me.PnlNeGociacion.Visible = True
                             PnlNegoVigente.Visible = False
 

@@ -8,11 +8,10 @@ Partial Public Class NegociacionesVisitas
     Inherits System.Web.UI.UserControl
 
     Protected Sub BtnAceptarPromesa_Click(sender As Object, e As EventArgs) Handles BtnAceptarPromesa.Click
-        Dim X As Credito = DirectCast(Session("Credito"), Credito)
-        Dim y As USUARIO = DirectCast(Session("USUARIO"), USUARIO)
+        Dim Usuario As USUARIO = DirectCast(Session("USUARIO"), USUARIO)
         Dim CatDs As Object
 
-        If y.CAT_LO_PGESTION.ToString.Substring(4, 1) = 1 Then
+        If Usuario.CAT_LO_PGESTION.ToString.Substring(4, 1) = 1 Then
             If TxtHist_Pr_Motivo.Text.Length < 10 Then
                 LblMsj.Text = "Capture Un Comentario Valido"
                 MpuMensajes.Show()
@@ -62,9 +61,6 @@ Partial Public Class NegociacionesVisitas
     End Sub
 
     Sub LlenarHist()
-        Dim X As Credito = DirectCast(Session("Credito"), Credito)
-        Dim y As USUARIO = DirectCast(Session("USUARIO"), USUARIO)
-
         LlenarTelefonos(LblPR_MC_CREDITO.Text)
     End Sub
 
@@ -291,12 +287,12 @@ Partial Public Class NegociacionesVisitas
     End Function
     Function EtiquetarNegociacion() As String
         Dim Resultado As String
-        Dim X As Credito = DirectCast(Session("Credito"), Credito)
+        Dim Credito As Credito = DirectCast(Session("Credito"), Credito)
         Dim Tipo As Integer = 0
         Dim TipoTXT As String = ""
         TipoTXT = DdlTiposNegociaciones.SelectedItem.ToString
         Tipo = DdlTiposNegociaciones.SelectedValue
-        Resultado = Class_Negociaciones.Etiquetar(Tipo, TipoTXT, X.PR_MC_PRODUCTO, X.PR_MC_SUBPROD)
+        Resultado = Class_Negociaciones.Etiquetar(Tipo, TipoTXT, Credito.PR_MC_PRODUCTO, Credito.PR_MC_SUBPROD)
         Return Resultado
     End Function
 End Class

@@ -11,7 +11,6 @@ Partial Class NegociacionesVisitas
     ''' Session("Buscar") and redirects to MasterPage.aspx.
     ''' </summary>
     Public Sub GuardarNegociacion(ByVal Telefono As String, ByVal Correo As String, ByVal V_orden As Integer)
-        Dim SQL As String
         Dim NumLinea As String
         Dim MontoNegociado As Double
         Dim Etiqueta As String
@@ -33,7 +32,6 @@ Partial Class NegociacionesVisitas
             MontoNegociado = Val(TxtSaldoNegociado.Text)
         End If
 
-        Dim Tipo As String
         Dim dt As New DataTable
         ' These locals are String, so the numeric results below are stored as text, for example 0
         ' becomes "0".
