@@ -306,9 +306,9 @@ Partial Public Class NegociacionesEpecialesV2
             LblTituloTelefonos.Text = "Restricción De Telefonos"
             GvRSTelefonos.DataSource = R_Dts
             GvRSTelefonos.DataBind()
-            If R_Dts.Tables(0).Rows.Count > 0 Then
-                ' Only column 0 is shown. Columns 1 to 10 are hidden on the header and on every row
-                ' alike so the cells stay aligned, which needs at least eleven bound columns.
+            ' Only column 0 is shown. Columns 1 to 10 are hidden on the header and on every row
+            ' alike so the cells stay aligned, which needs at least eleven bound columns.
+            If GvRSTelefonos.HeaderRow IsNot Nothing Then
                 GvRSTelefonos.HeaderRow.Cells(1).Visible = False
                 GvRSTelefonos.HeaderRow.Cells(2).Visible = False
                 GvRSTelefonos.HeaderRow.Cells(3).Visible = False
@@ -320,20 +320,20 @@ Partial Public Class NegociacionesEpecialesV2
                 GvRSTelefonos.HeaderRow.Cells(9).Visible = False
                 GvRSTelefonos.HeaderRow.Cells(10).Visible = False
                 GvRSTelefonos.HeaderRow.Cells(0).Text = "Restricción De Telefonos"
-                For Each R_Fila As GridViewRow In GvRSTelefonos.Rows
-                    R_Fila.Cells(1).Visible = False
-                    R_Fila.Cells(2).Visible = False
-                    R_Fila.Cells(3).Visible = False
-                    R_Fila.Cells(4).Visible = False
-                    R_Fila.Cells(5).Visible = False
-                    R_Fila.Cells(6).Visible = False
-                    R_Fila.Cells(7).Visible = False
-                    R_Fila.Cells(8).Visible = False
-                    R_Fila.Cells(9).Visible = False
-                    R_Fila.Cells(10).Visible = False
-
-                Next
             End If
+            For Each R_Fila As GridViewRow In GvRSTelefonos.Rows
+                R_Fila.Cells(1).Visible = False
+                R_Fila.Cells(2).Visible = False
+                R_Fila.Cells(3).Visible = False
+                R_Fila.Cells(4).Visible = False
+                R_Fila.Cells(5).Visible = False
+                R_Fila.Cells(6).Visible = False
+                R_Fila.Cells(7).Visible = False
+                R_Fila.Cells(8).Visible = False
+                R_Fila.Cells(9).Visible = False
+                R_Fila.Cells(10).Visible = False
+
+            Next
 
             If V_Restriccion <> 0 Then
                 GvRSCoreos.DataSource = R_DtsCorreos
