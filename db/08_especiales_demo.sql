@@ -5,10 +5,10 @@
 --   4000000003 12-month plan saved                4000000008 rating a phone
 --   4000000004 partial payment saved              4000000009 additional phones, e-mails, restrictions
 --   4000000005 promise in force, to look at      4000000010 contact data validated (DDV)
---   4000000011 manual inbound contact saved
+--   4000000011 manual inbound contact saved       4000000012 restriction result and option saved
 CREATE TEMP TABLE credito_base AS SELECT * FROM creditos WHERE pr_mc_credito = '1000000001';
 CREATE TEMP TABLE especiales (n integer);
-INSERT INTO especiales SELECT generate_series(1, 11);
+INSERT INTO especiales SELECT generate_series(1, 12);
 
 INSERT INTO creditos
 SELECT (jsonb_populate_record(b, jsonb_build_object('pr_mc_credito', (4000000000 + e.n)::text,

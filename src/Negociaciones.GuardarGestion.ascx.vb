@@ -276,9 +276,8 @@ Partial Public Class Negociaciones
         End If
 
 
-        ' This check is independent of the "RS" result above. When both apply, every checked row
-        ' is saved once by each block.
-        If DdlRS.SelectedValue <> "Seleccione" Then
+        ' When the result is also "RS", the block above has saved the checked rows already.
+        If DdlRS.SelectedValue <> "Seleccione" And DdlResultado_Gestion.SelectedValue.ToString.Substring(2, 2) <> "RS" Then
 
             For Each programaticItem As GridViewRow In GvRSTelefonos.Rows
 

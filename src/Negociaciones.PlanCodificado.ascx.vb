@@ -230,10 +230,10 @@ Partial Public Class Negociaciones
             End If
         End If
 
-        ' Nothing guards this comparison against "Seleccione", so it relies on a number of
-        ' payments already being chosen. It also runs after a rejected value has been cleared, and
-        ' Val of empty text is 0, so the payments then come out as 0.
-        If Not DdlCat_Ne_Num_Pagos0.SelectedValue = 12 Then
+        ' The check on "Seleccione" keeps it from the conversion to a number, as in the handler
+        ' of the list. This also runs after a rejected value has been cleared, and Val of empty
+        ' text is 0, so the payments then come out as 0.
+        If Not DdlCat_Ne_Num_Pagos0.SelectedValue = "Seleccione" AndAlso Not DdlCat_Ne_Num_Pagos0.SelectedValue = 12 Then
             TxtMontoPagos12.Visible = True
             TxtPagoInicial12.Visible = True
             LblMontoPagos12.Visible = True

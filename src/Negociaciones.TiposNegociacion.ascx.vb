@@ -532,7 +532,7 @@ Partial Public Class Negociaciones
                 ElseIf TxtHist_Pr_SupervisorAuto.Text = "" Then
                     LblMsj.Text = "Capture Un Usuario"
                     MpuMensajes.Show()
-                ElseIf LblEtiquetaNego.Text.Trim = "" Then
+                ElseIf LblEtiquetaNego.Text.Trim = "" Or LblEtiquetaNego.Text = "No existe etiqueta" Then
                     LblMsj.Text = "Etiqueta De Negociacion No Valida"
                     MpuMensajes.Show()
                 Else

@@ -241,9 +241,8 @@ Partial Public Class NegociacionesEpecialesV2
             Next
         End If
 
-        ' This runs whatever the result is. When the result is also "RS", each checked row is
-        ' written once by the block above and once here.
-        If DdlRS.SelectedValue <> "Seleccione" Then
+        ' When the result is also "RS", the block above has written the checked rows already.
+        If DdlRS.SelectedValue <> "Seleccione" And DdlResultado_Gestion.SelectedValue.ToString.Substring(2, 2) <> "RS" Then
             Dim IdGestion As Object
             Dim Grid_Telefonos As GridView = GvRSTelefonos
             For Each row As GridViewRow In Grid_Telefonos.Rows

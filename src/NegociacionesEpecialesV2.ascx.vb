@@ -75,6 +75,11 @@ Partial Public Class NegociacionesEpecialesV2
                 If TxtHist_Pr_SupervisorAuto.Text = "" Then
                     LblMsj.Text = "Capture Un Usuario"
                     MpuMensajes.Show()
+                ElseIf LblEtiquetaNego.Text Like "No existe etiq*" Then
+                    ' The label is cut by two characters (EtiquetarNegociacion), so the text that
+                    ' says no label matched comes here shortened.
+                    LblMsj.Text = "Etiqueta De Negociacion No Valida"
+                    MpuMensajes.Show()
                 Else
                     Dim UsuarioSesion As USUARIO = Session("USUARIO")
                     Dim ValidarUsuarioAutoriza As String

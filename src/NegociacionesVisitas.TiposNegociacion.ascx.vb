@@ -348,6 +348,9 @@ Partial Class NegociacionesVisitas
             ElseIf TxtHist_Pr_SupervisorAuto.Text = "" Then
                 LblMsj.Text = "Capture Un Usuario"
                 MpuMensajes.Show()
+            ElseIf LblEtiquetaNego.Text = "No existe etiqueta" Then
+                LblMsj.Text = "Etiqueta De Negociacion No Valida"
+                MpuMensajes.Show()
             Else
                 Dim Usuario As USUARIO = Session("USUARIO")
                 Dim Rs As String = Class_CapturaVisitas.VariosQ(TxtContrasenaAuto.Text, TxtHist_Pr_SupervisorAuto.Text, 11)

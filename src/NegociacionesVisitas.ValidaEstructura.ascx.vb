@@ -79,7 +79,7 @@ Partial Public Class NegociacionesVisitas
             ElseIf Me.DdlTiposNegociaciones.SelectedItem.ToString() = "Pago Parcial" And FechaV < Today Then
                 CadenaErrores = "La Fecha De Pago No Puede Ser Menor A " + Now.ToShortDateString.Substring(0, 10)
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTPP" And Me.TxtMontoPV.Text = "" Then
-
+                CadenaErrores = "Capture El Monto"
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTPE" And Me.TxtMontoPV.Text = "" Then
                 CadenaErrores = "Capture El Monto"
             ElseIf Me.DdlResultado_Gestion.SelectedValue.Substring(0, 4) = "GTPE" And Me.TxtFechaPV.Text = "" Then

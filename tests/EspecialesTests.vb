@@ -317,6 +317,19 @@ Public Class EspecialesTests
     End Sub
 
     <Fact>
+    Public Sub Restringir_con_un_resultado_de_restriccion_guarda_cada_marcado_una_vez()
+        Dim N As Navegador = Abrir("4000000012")
+        Cambiar(N, "DdlTiposNegociaciones", "PP")
+        LlamarAlPrimerTelefono(N)
+        Cambiar(N, "DdlRS", Opcion(N, "DdlRS", "GTRS"))
+        Enviar(N, "GvRSTelefonos$ctl02$CbxRS", "on", "GvRSTelefonos$ctl02$DdlEscenario", "Escenario 1", "GvRSCoreos$ctl02$CbxRS", "on", "GvRSCoreos$ctl02$DdlEscenario", "Escenario 2", "BtnAceptarTelefonos", "Aceptar")
+        Cambiar(N, "DdlResultado_Gestion", Opcion(N, "DdlResultado_Gestion", "GTRS"))
+        Enviar(N, "DdlEscenario", "Escenario 1", "TxtHist_Ge_Comentario", "CLIENTE PIDE NO LLAMAR A ESE NUMERO", "TxtFechaPV", Dia(3, "ddMMyy"), "TxtMontoPV", "700", "BtnGuardar", "Guardar")
+        Assert.EndsWith("/MasterPage.aspx", N.Url)
+        Assert.Equal("GT|TELEFONO RESTRINGIDO|5512345678,IN|RESTRINGIR EMAIL|cliente@example.com", Bd.Valor("SELECT string_agg(grupo || '|' || resultado || '|' || restringido, ',' ORDER BY id) FROM gestiones WHERE credito = '4000000012' AND tipo_registro = '3'"))
+    End Sub
+
+    <Fact>
     Public Sub Telefonos_correos_y_restricciones_de_la_llamada_se_guardan()
         Dim N As Navegador = Abrir("4000000009")
         Cambiar(N, "DdlTiposNegociaciones", "PP")
@@ -375,6 +388,22 @@ Public Class EspecialesTests
         Assert.Equal("Seleccione Telefono De Contacto", Texto(N, "LblMsj"))
         Assert.Equal(0L, Cuenta("SELECT count(*) FROM gestiones WHERE credito = @p1", "4000000001"))
         Assert.Equal(0L, Cuenta("SELECT count(*) FROM promesas WHERE credito = @p1", "4000000001"))
+    End Sub
+
+    <Fact>
+    Public Sub Sin_etiqueta_para_el_producto_no_se_guarda()
+        Bd.Valor("UPDATE creditos SET pr_mc_producto = 'Otro' WHERE pr_mc_credito = '4000000001'")
+        Try
+            Dim N As Navegador = Abrir("4000000001")
+            Cambiar(N, "DdlTiposNegociaciones", "60")
+            Cambiar(N, "RblTipo", "Saldo")
+            Cambiar(N, "TxtSaldoNegociado", "5000")
+            Enviar(N, "TxtDescuentoCapturado", "50", "TxtMontoPagosU", "5000", "TxtFechaPagoU", Dia(5), "BtnVisualizar", "Validar")
+            Enviar(N, "TxtHist_Pr_SupervisorAuto", "supervisor1", "TxtContrasenaAuto", "supervisor1", "BtnGuardar", "Guardar")
+            Assert.Equal("Etiqueta De Negociacion No Valida", Texto(N, "LblMsj"))
+        Finally
+            Bd.Valor("UPDATE creditos SET pr_mc_producto = 'Front End' WHERE pr_mc_credito = '4000000001'")
+        End Try
     End Sub
 
     <Fact>

@@ -251,6 +251,10 @@ Public Class NegociacionesTests
         Dim P As New Pantalla("1000000004")
         P.Cambiar("DdlTiposNegociaciones", "70")
         Assert.Equal("$5,400.00", P.T("LblMinSaldoNego2"))
+        ' A balance typed before the number of payments is kept, with nothing to split yet.
+        P.Cambiar("RblTipo0", "Saldo")
+        P.Cambiar("TxtSaldoNegociado0", "12000")
+        Assert.Equal("12000", P.T("TxtSaldoNegociado0"))
         P.Cambiar("DdlCat_Ne_Num_Pagos0", "6")
         P.Cambiar("RblTipo0", "Saldo")
         P.Cambiar("TxtSaldoNegociado0", "25000")
@@ -463,6 +467,22 @@ Public Class NegociacionesTests
     End Sub
 
     <Fact>
+    Public Sub Sin_etiqueta_para_el_producto_no_se_guarda()
+        Preparar("2000000011")
+        Bd.Valor("UPDATE creditos SET pr_mc_producto = 'Otro' WHERE pr_mc_credito = '2000000011'")
+        Try
+            Dim P As New Pantalla("2000000011")
+            P.Cambiar("DdlTiposNegociaciones", "0")
+            P.Enviar("TxtMontoPagosU", "10000", "TxtFechaPagoU", Dia(10), "BtnVisualizar", "Validar")
+            Guardar(P, "PRN1")
+            Assert.Equal("Etiqueta De Negociacion No Valida", P.T("LblMsj"))
+            Assert.Equal(0L, Cuenta("SELECT count(*) FROM promesas WHERE credito = '2000000011'"))
+        Finally
+            Bd.Valor("UPDATE creditos SET pr_mc_producto = 'Front End' WHERE pr_mc_credito = '2000000011'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Guardar_plan_de_pagos_guarda_gestion_cuotas_y_da_el_convenio_pdf()
         Preparar("2000000001")
         Dim P As Pantalla = PlanA12Meses("2000000001")
@@ -576,6 +596,21 @@ Public Class NegociacionesTests
         Assert.Contains("Telefono Restringido Escenario 1", CStr(Bd.Valor("SELECT comentario FROM gestiones WHERE credito = '2000000007' AND tipo_registro = '3' AND grupo = 'GT'")))
         Assert.Equal("RESTRINGIR EMAIL|cliente@example.com", Bd.Valor("SELECT resultado || '|' || restringido FROM gestiones WHERE credito = '2000000007' AND tipo_registro = '3' AND grupo = 'IN'"))
         Assert.Equal(1L, Cuenta("SELECT count(*) FROM gestiones WHERE credito = '2000000007' AND tipo_registro = '1' AND subcodigo = 'PV'"))
+    End Sub
+
+    <Fact>
+    Public Sub Restringir_con_un_resultado_de_restriccion_guarda_cada_marcado_una_vez()
+        Preparar("2000000007")
+        Dim P As New Pantalla("2000000007")
+        P.Cambiar("DdlTiposNegociaciones", "PP")
+        P.Direccion("GT")
+        P.Cambiar("DdlRS", P.Opcion("DdlRS", "GTRS"))
+        P.Calificar(0)
+        P.Cambiar("DdlResultado_Gestion", P.Opcion("DdlResultado_Gestion", "GTRS"))
+        P.Enviar("GvRSTelefonos$ctl02$CbxRS", "on", "GvRSTelefonos$ctl02$DdlEscenario", "Escenario 1", "GvRSCoreos$ctl02$CbxRS", "on", "GvRSCoreos$ctl02$DdlEscenario", "Escenario 2", "BtnAceptarTelefonos", "Aceptar")
+        P.Enviar("DdlEscenario", "Escenario 1", "TxtMontoPV", "800", "TxtFechaPV", Dia6(4), "TxtHist_Ge_Comentario", "Cliente pide no llamar a ese numero", "BtnGuardar", "Guardar")
+        Assert.Equal("Promesa Vigente Para " & Dia(4) & " Por $800.00", P.T("LblPromesa"))
+        Assert.Equal("GT|TELEFONO RESTRINGIDO|5512345678,IN|RESTRINGIR EMAIL|cliente@example.com", Bd.Valor("SELECT string_agg(grupo || '|' || resultado || '|' || restringido, ',' ORDER BY id) FROM gestiones WHERE credito = '2000000007' AND tipo_registro = '3'"))
     End Sub
 
     <Fact>

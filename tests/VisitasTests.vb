@@ -178,6 +178,22 @@ Public Class VisitasTests
     End Sub
 
     <Fact>
+    Public Sub Sin_etiqueta_para_el_producto_no_se_guarda()
+        Bd.Valor("UPDATE creditos SET pr_mc_producto = 'Otro' WHERE pr_mc_credito = '1000000005'")
+        Try
+            Dim N As Navegador = Visita("1000000005")
+            N.Cambiar(C(N, "DdlTiposNegociaciones"), Opcion(N, "DdlTiposNegociaciones", "Pago Unico"))
+            N.Cambiar(C(N, "RblTipo"), "Saldo")
+            N.Cambiar(C(N, "TxtSaldoNegociado"), "4000")
+            N.Enviar(C(N, "TxtMontoPagosU"), "4000", C(N, "TxtFechaPagoU"), Dia(5), C(N, "BtnVisualizar"), "Validar")
+            N.Enviar(C(N, "TxtHist_Pr_SupervisorAuto"), "supervisor1", C(N, "TxtContrasenaAuto"), "supervisor1", C(N, "BtnGuardar"), "Guardar")
+            Assert.Equal("Etiqueta De Negociacion No Valida", T(N, "LblMsj"))
+        Finally
+            Bd.Valor("UPDATE creditos SET pr_mc_producto = 'Front End' WHERE pr_mc_credito = '1000000005'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Guardar_con_telefono_y_correo_adicionales_y_un_telefono_restringido()
         Dim N As Navegador = PagoParcial("3000000005", "PROMESA DE PAGO")
         N.Cambiar(C(N, "DdlInformacion_Adicional"), "GOIA")
