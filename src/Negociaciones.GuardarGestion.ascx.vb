@@ -273,11 +273,8 @@ Partial Public Class Negociaciones
                                              "", "", vmaster1.ACCION, vmaster1.NOPAGO, visita1.PR_MC_CODIGO, 2, "", "", visita1.PR_CA_SEGMENTO, LblCampo.Text, LblTipoCampo.Text, visita1.PR_CF_NUMCLIENTE, lbl_Tel2.Text, 3, idLlamada, numTel, "", "", "")
                 End If
             Next
-        End If
-
-
-        ' When the result is also "RS", the block above has saved the checked rows already.
-        If DdlRS.SelectedValue <> "Seleccione" And DdlResultado_Gestion.SelectedValue.ToString.Substring(2, 2) <> "RS" Then
+        ElseIf DdlRS.SelectedValue <> "Seleccione" Then
+            ' Only when the result is not "RS" itself: that block has saved the checked rows.
 
             For Each programaticItem As GridViewRow In GvRSTelefonos.Rows
 

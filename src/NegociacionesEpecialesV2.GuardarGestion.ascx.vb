@@ -239,10 +239,8 @@ Partial Public Class NegociacionesEpecialesV2
                     IdGestion = Class_MasterPage.GuradarGestion(LblPR_MC_CREDITO.Text, Credito.PR_MC_PRODUCTO, USUARIO.CAT_LO_USUARIO, "IN", "RESTRINGIR EMAIL", "RS", "", Me.GenerarComentario(6, LblCorreo.Text, ReparaTelefono(TxtHist_Ge_Telefono.Text), DdlEscenario.SelectedValue), typeCall, ReparaTelefono(TxtHist_Ge_Telefono.Text), Credito.PR_MC_AGENCIA, "", "", Aplicacion.ACCION, Aplicacion.NOPAGO, Credito.PR_MC_CODIGO, 2, "", "", Credito.PR_CA_SEGMENTO, LblCampo.Text, LblTipoCampo.Text, Credito.PR_CF_NUMCLIENTE, LblCorreo.Text, 3, callid, phoneNumber, "", "", "")
                 End If
             Next
-        End If
-
-        ' When the result is also "RS", the block above has written the checked rows already.
-        If DdlRS.SelectedValue <> "Seleccione" And DdlResultado_Gestion.SelectedValue.ToString.Substring(2, 2) <> "RS" Then
+        ElseIf DdlRS.SelectedValue <> "Seleccione" Then
+            ' Only when the result is not "RS" itself: that block has written the checked rows.
             Dim IdGestion As Object
             Dim Grid_Telefonos As GridView = GvRSTelefonos
             For Each row As GridViewRow In Grid_Telefonos.Rows
